@@ -1,0 +1,129 @@
+namespace RPSCloud
+{
+	/// <summary>
+	/// Holder of service and proxy settings. CloudRestfulService copies these only during setup, so
+	/// later edits take effect only after GetCBSDetails is called again.
+	/// </summary>
+	public class WSStateInfo
+	{
+		private bool m_useProxy;
+		private bool m_useDefaultCredentials;
+		private bool _loadedParameters;
+		private string m_webServiceURL = string.Empty;
+		private string m_webServiceUser = string.Empty;
+		private string m_webServicePassword = string.Empty;
+		private string m_webServicePartnerID = string.Empty;
+		private string m_proxyURL = string.Empty;
+		private string m_proxyPort = string.Empty;
+		private string m_proxyUser = string.Empty;
+		private string m_proxyPassword = string.Empty;
+		private string m_proxyDomain = string.Empty;
+		private string m_globalIP = string.Empty;
+		private string m_globalPort = string.Empty;
+		private string m_iniFilePath = string.Empty;
+
+		public string WebServiceURL
+		{
+			get { return m_webServiceURL; }
+			set { m_webServiceURL = value; }
+		}
+
+		public string WSUser
+		{
+			get { return m_webServiceUser; }
+			set { m_webServiceUser = value; }
+		}
+
+		public string WSPassword
+		{
+			get { return m_webServicePassword; }
+			set { m_webServicePassword = value; }
+		}
+
+		/// <summary>
+		/// Setup sends WSDealerID and WSPassword to the service.
+		/// </summary>
+		public string WSDealerID
+		{
+			get { return m_webServicePartnerID; }
+			set { m_webServicePartnerID = value; }
+		}
+
+		public bool UseProxy
+		{
+			get { return m_useProxy; }
+			set { m_useProxy = value; }
+		}
+
+		public string ProxyURL
+		{
+			get { return m_proxyURL; }
+			set { m_proxyURL = value; }
+		}
+
+		/// <summary>
+		/// Kept as text. WebProxyTest parses it, and text that does not parse becomes port 0.
+		/// </summary>
+		public string ProxyPort
+		{
+			get { return m_proxyPort; }
+			set { m_proxyPort = value; }
+		}
+
+		public bool UseDefaultCredentials
+		{
+			get { return m_useDefaultCredentials; }
+			set { m_useDefaultCredentials = value; }
+		}
+
+		public string ProxyUser
+		{
+			get { return m_proxyUser; }
+			set { m_proxyUser = value; }
+		}
+
+		public string ProxyPassword
+		{
+			get { return m_proxyPassword; }
+			set { m_proxyPassword = value; }
+		}
+
+		public string ProxyDomain
+		{
+			get { return m_proxyDomain; }
+			set { m_proxyDomain = value; }
+		}
+
+		public string GlobalIP
+		{
+			get { return m_globalIP; }
+			set { m_globalIP = value; }
+		}
+
+		public string GlobalPort
+		{
+			get { return m_globalPort; }
+			set { m_globalPort = value; }
+		}
+
+		/// <summary>
+		/// Overwrites every field at once. Null arguments are stored as given and replace the
+		/// empty-string defaults.
+		/// </summary>
+		public void LoadWSParameters(string webServiceURL, string webServiceUser, string webServicePassword, string webServicePartnerID, bool useProxy, string proxyURL, string proxyPort, bool useDefaultCredentials, string proxyUser, string proxyPassword, string proxyDomain)
+		{
+			m_webServiceURL = webServiceURL;
+			m_webServiceUser = webServiceUser;
+			m_webServicePassword = webServicePassword;
+			m_webServicePartnerID = webServicePartnerID;
+			m_useProxy = useProxy;
+			m_proxyURL = proxyURL;
+			m_proxyPort = proxyPort;
+			m_useDefaultCredentials = useDefaultCredentials;
+			m_proxyUser = proxyUser;
+			m_proxyPassword = proxyPassword;
+			m_proxyDomain = proxyDomain;
+			_loadedParameters = true;
+		}
+	}
+}
