@@ -1,0 +1,41 @@
+// The start of the program. The main application that hosts the parts is not in the code; this
+// creates each part's real classes as that application would and sets one job going. A part's
+// commands are in a file of their own beside this one.
+using System;
+using System.Collections.Generic;
+using System.Linq;
+
+namespace ramvmain
+{
+    internal static partial class Program
+    {
+        private class Command
+        {
+            public string Name;
+            public string Usage;
+            public Func<string[], int> Run;
+        }
+
+        // One line a command: its name, its arguments, and the part's entry that runs it.
+        private static readonly List<Command> Commands = new List<Command>
+        {
+        };
+
+        [STAThread]
+        private static int Main(string[] args)
+        {
+            Command command = args.Length > 0 ? Commands.FirstOrDefault(c => c.Name == args[0]) : null;
+            if (command == null)
+            {
+                // 006 RPSElevation starts the program with -Elevated only.
+                Console.WriteLine("ramvmain <command> <arguments>; the commands:");
+                foreach (Command c in Commands)
+                {
+                    Console.WriteLine("  {0} {1}", c.Name, c.Usage);
+                }
+                return args.Length == 0 || args[0] == "-Elevated" ? 0 : 1;
+            }
+            return command.Run(args.Skip(1).ToArray());
+        }
+    }
+}
