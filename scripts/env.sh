@@ -15,9 +15,15 @@ if [ ${#missing[@]} -gt 0 ]; then
 fi
 trap 'kill $(jobs -p) 2>/dev/null || true' EXIT
 if [ -z "$DISPLAY" ]; then
-    export DISPLAY=:99
-    [ -e /tmp/.X11-unix/X99 ] || { Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >"$RUN/xvfb.log" 2>&1 & sleep 1; }
+    rm -f "$RUN/display"
+    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$RUN/display" 2>"$RUN/xvfb.log" &
+    while [ ! -s "$RUN/display" ]; do sleep 0.1; done
+    export DISPLAY=:$(cat "$RUN/display")
 fi
+# A free port on 127.0.0.1 for a stand-in server (runs of several checkouts may share the machine).
+free_port() {
+    python3 -c 'import socket; s = socket.socket(); s.bind(("127.0.0.1", 0)); print(s.getsockname()[1])'
+}
 export MONO_REGISTRY_PATH=$RUN/registry MONO_IOMAP=all PATH=$ROOT/stubs/cmd:$PATH
 dotnet build "$ROOT/RPS.sln" -nologo -v q -clp:ErrorsOnly
 for setup in "$ROOT"/scripts/setup.d/*.sh; do
