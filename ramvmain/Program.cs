@@ -19,6 +19,7 @@ namespace ramvmain
         // One line a command: its name, its arguments, and the part's entry that runs it.
         private static readonly List<Command> Commands = new List<Command>
         {
+            new Command { Name = "cloud", Usage = Cloud.Usage, Run = Cloud.Run },
         };
 
         [STAThread]

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Net;
 using System.Web.Script.Serialization;
 using RestSharp;
+using RestSharp.Authenticators;
 using RPSCloud.Exceptions;
 using RPSCloud.Enums;
 using RPSCloud.JSONObjects;
@@ -57,7 +58,9 @@ namespace RPSCloud
         }
 
 
-        // Placeholder method
+        /// <summary>
+        /// Sends the client's requests through the proxy, as WebProxyTest tests it.
+        /// </summary>
         public void SetupWebProxy(bool useProxy,
                                   string proxyURL,
                                   string proxyPort,
@@ -67,6 +70,18 @@ namespace RPSCloud
                                   string proxyDomain
                                   )
         {
+            if (useProxy)
+            {
+                int port = 0;
+                int.TryParse(proxyPort, out port);
+                WebProxy proxy = new WebProxy(proxyURL, port);
+                proxy.UseDefaultCredentials = useDefaultCredentials;
+                if (!useDefaultCredentials)
+                {
+                    proxy.Credentials = new NetworkCredential(proxyUser, proxyPassword, proxyDomain);
+                }
+                _restClient.Proxy = proxy;
+            }
         }
 
 
@@ -861,7 +876,7 @@ namespace RPSCloud
 
         public static void ToggleValidatingCerts(bool allowBadCerts)
         {
-            ServicePointManager.ServerCertificateValidationCallback = null;
+            ServicePointManager.ServerCertificateValidationCallback = allowBadCerts ? AcceptAllCertifications : (RemoteCertificateValidationCallback)null;
         }
 
         private static bool AcceptAllCertifications(object sender, X509Certificate certification, X509Chain chain, SslPolicyErrors sslPolicyErrors)

@@ -94,10 +94,6 @@ namespace RPSCloud
 			return proxyTest.TestProxyConnection(false, useProxy, proxyURL, proxyPort, useDefaulatCredentials, proxyuser, password, domain);
 		}
 
-		/// <summary>
-		/// If TestConnection returns a value this switch does not list, status keeps whatever the
-		/// caller passed in.
-		/// </summary>
 		public void TestCloudConnection(ref string errorMessage, ref CloudConnectionStatus status)
 		{
 			errorMessage = string.Empty;
@@ -121,6 +117,9 @@ namespace RPSCloud
 						break;
 					case CBSEnums.ConnectionStatus.UnknownError:
 						status = CloudConnectionStatus.UN_KNOWN;
+						break;
+					case CBSEnums.ConnectionStatus.UserIsNotActivated:
+						status = CloudConnectionStatus.USER_NOT_ACTIVATED;
 						break;
 				}
 			}
