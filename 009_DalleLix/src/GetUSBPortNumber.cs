@@ -80,7 +80,7 @@ namespace DalleLix
         //
         // Build portname hash map
         //
-        Dictionary<string, string> BuildPortNameHash(string[] portsToMap)
+        internal Dictionary<string, string> BuildPortNameHash(string[] portsToMap)
         {
             Dictionary<string, string> targetMap = new Dictionary<string, string>();
             // Mine the registry, starting HKLM\SYSTEM\CurrentControlSet\Enum\USB" and cycle recursively through the sub_keys under it
@@ -157,7 +157,8 @@ namespace DalleLix
             bool retValue = false;
             foreach(string str in arrStrings)
             {
-                if (str.IndexOf(stringToFind) != -1)
+                // Registry key names are case-insensitive (Mono's registry keeps them in lower case).
+                if (str.IndexOf(stringToFind, StringComparison.OrdinalIgnoreCase) != -1)
                 {                    
                     retValue = true;
                     break;
