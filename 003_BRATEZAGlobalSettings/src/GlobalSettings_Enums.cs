@@ -10,7 +10,8 @@ namespace BRATEZA.GlobalSettings
         IconName = 3, ResourceManager = 4,
         Version = 5, PropertyPageColors = 6, RPSPath = 7,
         InstallPath = 8, DBType = 9, ConnectionString = 10,
-        SQLDatabaseName = 11, SQLUserName = 12, SQLPassword = 13, Developer=14
+        SQLDatabaseName = 11, SQLUserName = 12, SQLPassword = 13, Developer=14,
+        HELP = 15, ERRORFOLDER = 16, PANELPREFAB = 17, GetRPSToolPath = 18
     };
     /// <summary>
     /// Starts at 1, so 0, the default of an unset field, is not a member.
