@@ -52,7 +52,7 @@ namespace BRATEZA.GlobalSettings
         public static byte[] GetCRC(byte[] input)
         {
             byte[] retvalue = null;
-            int adamCRC = 0;
+            int adamCRC = 7439;
             int uiPrevCRC = 7439;
             CRC16 cCRC = new CRC16();
             for (int i = 0; i < input.Length; i++)
