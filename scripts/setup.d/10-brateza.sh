@@ -5,12 +5,15 @@
 # 128-255). An ISO-8859-1 locale makes it Windows-1252, the ANSI code page of a Windows machine, so
 # the DAT blobs written and read with it keep every byte. Only LC_CTYPE is set (LC_ALL would
 # override it); the locale is generated into the run's folder.
+missing=()
+[ -e /usr/share/i18n/locales/en_US ] || missing+=(locales)
+command -v openssl >/dev/null || missing+=(openssl)
+if [ ${#missing[@]} -gt 0 ]; then
+    SUDO=; [ "$(id -u)" = 0 ] || SUDO=sudo
+    $SUDO apt-get update -q
+    DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y -q --no-install-recommends "${missing[@]}"
+fi
 if [ ! -e "$RUN/locale/en_US.ISO-8859-1" ]; then
-    if [ ! -e /usr/share/i18n/locales/en_US ]; then
-        SUDO=; [ "$(id -u)" = 0 ] || SUDO=sudo
-        $SUDO apt-get update -q
-        DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y -q --no-install-recommends locales
-    fi
     mkdir -p "$RUN/locale"
     localedef -i en_US -f ISO-8859-1 "$RUN/locale/en_US.ISO-8859-1"
 fi
