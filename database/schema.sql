@@ -1,0 +1,38 @@
+-- The program's SQL Server database: the tables, columns and stored procedures that the code's SQL
+-- uses, in their plainest working form. The SQL Server stand-in (stubs/SqlServer) loads it into a
+-- fresh database at its start. Batches are separated by GO lines; each part adds what its jobs need.
+
+-- 003 CUtility lock checks.
+CREATE TABLE LockPanel (PanelGUID uniqueidentifier, OperatorGUID uniqueidentifier);
+CREATE TABLE UnlockPanel (PanelGUID uniqueidentifier, Date datetime);
+GO
+-- 012 DatFileOperations: a panel's DAT image by panel GUID, and the default DAT of a panel type.
+CREATE TABLE DAT (GUID uniqueidentifier, Data nvarchar(max));
+CREATE TABLE DefaultDat (PanelTypeID int, Data nvarchar(max));
+GO
+-- 004 clsCreateAccountBackup.
+CREATE TABLE Panel (GUID uniqueidentifier, paneltype int, ConnectionType int, is_remote_user_supported bit, ROMRevision nvarchar(50));
+GO
+-- 007 frmHistory.
+CREATE TABLE History (PanelGUID uniqueidentifier, PanelName nvarchar(100), EventID int, EventDate datetime, EventTime datetime, CreateDate datetime, AccountNum nvarchar(50), AreaNum nvarchar(50), Details nvarchar(max));
+CREATE TABLE tblHistoryGroupEvents (EventID int, EventName nvarchar(100));
+GO
+-- 010 clsCBSDetails: proxy, web services (ID 1 cellular, ID 2 cloud) and the operators' credentials.
+CREATE TABLE accountpanelmapping (AccountGUID uniqueidentifier, PanelProductID nvarchar(50));
+CREATE TABLE PROXY_SETTINGS (UseProxy bit, URL nvarchar(250), Port nvarchar(10));
+CREATE TABLE PROXY_CREDENTIALS (OperatorGUID uniqueidentifier, UseDefault bit, [User] nvarchar(100), Password nvarchar(250), Domain nvarchar(100));
+CREATE TABLE OPERATOR_WEBSERVICE (ID int, URL nvarchar(250));
+CREATE TABLE WEBSERVICEUSER_MASTER (OperatorGUID uniqueidentifier, ID int, WSUserName nvarchar(100), WSPassword nvarchar(250), WSDealerdID nvarchar(100));
+GO
+CREATE PROCEDURE NET_GetProxy AS
+SELECT UseProxy, URL, Port FROM PROXY_SETTINGS
+GO
+CREATE PROCEDURE NET_GetOperatorProxyCredentials @OperatorGUID nvarchar(250) AS
+SELECT UseDefault, [User], Password, Domain FROM PROXY_CREDENTIALS WHERE OperatorGUID = @OperatorGUID
+GO
+CREATE PROCEDURE NET_GetWebServiceTypes AS
+SELECT ID, URL FROM OPERATOR_WEBSERVICE
+GO
+CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
+SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
+GO
