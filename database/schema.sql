@@ -36,3 +36,29 @@ GO
 CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
 SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
 GO
+-- 002 clsAccountInfo: the account details of a panel and its panel type (the PIF type that reads
+-- its DAT, the PEG definition file of its property pages). Panel type 25 and one panel of it, with
+-- its DAT (one line a parameter, read by the PIF stand-in of stubs/PEGDLL).
+ALTER TABLE Panel ADD Name nvarchar(100);
+ALTER TABLE Panel ADD AccountNumber nvarchar(50);
+ALTER TABLE Panel ADD Address nvarchar(250);
+ALTER TABLE Panel ADD Contact nvarchar(100);
+ALTER TABLE Panel ADD VoicePhone nvarchar(50);
+ALTER TABLE Panel ADD DataPhone nvarchar(50);
+CREATE TABLE Panels (PanelTypeID int, PanelTypeName nvarchar(100), Family int, PIFDefinition nvarchar(100), PEGDefinition nvarchar(100));
+INSERT INTO Panels VALUES (25, '6412 Control Panel', 1, 'NET_PEGDLL.PIFDefinition', '6412.peg');
+INSERT INTO Panel (GUID, paneltype, Name, AccountNumber, Address, Contact, VoicePhone, DataPhone)
+VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 25, 'Harbor Street Bakery', '004211', '12 Harbor Street, Portland', 'Maria Lopez', '555-0142', '555-0143');
+INSERT INTO DAT VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 'ACCT_NUMBER=004211
+INSTALLER=North Alarm Service
+INSTALL_DATE=2021-03-15
+SITE_PHONE=555-0142
+DEALER=D-117
+PT_TEXT=Front Door|Back Door|Living Room|Kitchen|Garage|Basement|Bedroom|Smoke Hall
+PT_TYPE=2|0|1|1|2|1|1|3
+PT_AREA=1|1|1|1|2|2|1|1
+PT_ENTRY=30|0|0|0|45|0|0|0
+USER_NAME=Master|Anna|Ben|Service
+USER_CODE=1234|5678|2468|9999
+USER_LEVEL=0|1|1|2');
+GO

@@ -23,6 +23,7 @@ namespace ramvmain
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },
+            new Command { Name = "report", Usage = Report.Usage, Run = Report.Run },
         };
 
         [STAThread]

@@ -287,4 +287,22 @@ ErrHandler:
 
 #End Region
 
+    Private Sub PrintReport()
+        Dim lRet As Long
+        Dim sLogText As String
+        Try
+            ' The log entry is written only after the print call returns, so a print that throws
+            ' is never logged.
+            CrystalReportCompareViewer.PrintReport()
+            sLogText = "'" & gAcctInfo.Title & "' " & ReportText(1001) & " Printer"
+            ' A nonzero callback result raises an error, and the empty Catch drops it along with
+            ' any other exception.
+            lRet = goClientCallback.CallBack(34S, String.Empty, sLogText, gAcctInfo.PanelGUID, gAcctInfo.AccountName)
+            If lRet <> 0 Then
+                Err.Raise(vbObjectError + 6703)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
 End Class

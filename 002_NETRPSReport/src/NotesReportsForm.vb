@@ -675,4 +675,31 @@ ResumePoint:
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Prints, then reports the print to the host through the client callback. Errors from either
+    ''' step end in the empty Catch, so no message is shown.
+    ''' </summary>
+    Private Sub PrintReport()
+        Dim PrintErr As Long
+        Dim sDocument As String
+        Try
+            CrystalNotesReport.PrintReport()
+            ' When AccountName is "---" the document name carries only the title, for example 'T'
+            ' instead of 'T - Name'.
+            If gAcctInfo.AccountName = "---" Then
+                sDocument = "'" & gAcctInfo.Title & "' " & ReportText(1001) & " Printer"
+            Else
+                sDocument = "'" & gAcctInfo.Title & " - " & gAcctInfo.AccountName & "' " & ReportText(1001) & " Printer"
+            End If
+
+            PrintErr = goClientCallback.CallBack(CShort(34), "", sDocument, gAcctInfo.PanelGUID, gAcctInfo.AccountName)
+            ' A nonzero callback result is treated as a failure.
+            If PrintErr Then
+                Err.Raise(vbObjectError + 6703)
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
 End Class

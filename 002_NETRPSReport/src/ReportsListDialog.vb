@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On 
 
 Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
 ''' <summary>
 ''' Lists an account's panel reports with checkboxes and prints or exports the checked ones. The
 ''' logo is bound to the master report when the form loads.
@@ -350,4 +351,88 @@ ErrSectionHandler:
         ' Unchecks every item so the dialog always opens with nothing selected.
         BtnClear_Click(Me, New System.EventArgs)
     End Sub
+    ' -----------------------------------------------------------------------------
+    ' -- sub :ExportReports
+    ' Purpose : Export the Reports
+    ' -----------------------------------------------------------------------------
+    Private Function ExportReports(ByVal eCurrentFormat As ExportFormats, _
+                   ByVal sFileName As String, _
+                   ByVal sFileExtension As String, _
+                   ByVal frmSaveFile As frmFile, _
+                   ByVal sMasterReportName As String)
+        BuildMainReport()
+
+        Dim oDestinationOptions As DiskFileDestinationOptions
+        Dim oExportOptions As ExportOptions
+        Dim oPDFFormatOptions As New PdfRtfWordFormatOptions
+        Dim oHTMLFormatOptions As New HTMLFormatOptions
+        oPDFFormatOptions.FirstPageNumber = 1
+        ' The report is built first so the engine can count its pages. The range 1 to the last
+        ' page exports the whole report. These options are shared by PDF, RTF and Word.
+        oPDFFormatOptions.LastPageNumber = _
+                        masterReport.FormatEngine.GetLastPageNumber(New ReportPageRequestContext)
+        oPDFFormatOptions.UsePageRange = True
+        oExportOptions = masterReport.ExportOptions
+        oDestinationOptions = New DiskFileDestinationOptions()
+
+        ' Only the last four characters are compared, so "report.pdf" with ".pdf" is kept and
+        ' "report" becomes "report.pdf". A name shorter than four characters throws
+        ' ArgumentOutOfRangeException.
+        If sFileName.Substring(sFileName.Length - 4, 4) = sFileExtension Then
+            oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName
+        Else
+            oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName & sFileExtension
+        End If
+        oExportOptions.DestinationOptions = oDestinationOptions
+        oExportOptions.ExportDestinationType = ExportDestinationType.DiskFile
+        Dim sDescription As String
+
+        ' A format not listed exports nothing and leaves sDescription as Nothing, yet the callback
+        ' below still runs.
+        Select Case eCurrentFormat
+            Case ExportFormats.efPDF
+                oExportOptions.ExportFormatType = ExportFormatType.PortableDocFormat
+                oExportOptions.FormatOptions = oPDFFormatOptions
+                masterReport.Export(oExportOptions)
+                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
+                                    "' " & ReportText(1002)
+
+            Case ExportFormats.efRTF
+                oExportOptions.ExportFormatType = ExportFormatType.RichText
+                oExportOptions.FormatOptions = oPDFFormatOptions
+                masterReport.Export(oExportOptions)
+                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
+                                                "' " & ReportText(1003)
+
+            Case ExportFormats.efHTML
+                ' HTML is written with ExportToDisk to the name exactly as given, so the extension
+                ' handling above does not apply to it.
+                Dim sHTMLFile As String = frmSaveFile.lstFileName.Path & "\" & sFileName
+                masterReport.ExportToDisk(ExportFormatType.HTML40, sHTMLFile)
+                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
+                                    "' " & ReportText(1006)
+
+            Case ExportFormats.efExcel
+                oExportOptions.ExportFormatType = ExportFormatType.Excel
+                oExportOptions.FormatOptions = New ExcelFormatOptions
+                masterReport.Export(oExportOptions)
+                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
+                                    "' " & ReportText(1005)
+
+            Case ExportFormats.efWord
+                oExportOptions.ExportFormatType = ExportFormatType.WordForWindows
+                oExportOptions.FormatOptions = oPDFFormatOptions
+                masterReport.Export(oExportOptions)
+                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
+                                    "' " & ReportText(1007)
+        End Select
+
+        Dim retVal As Long
+        retVal = goClientCallback.CallBack(34S, String.Empty, sDescription, _
+                                            gAcctInfo.PanelGUID, gAcctInfo.PanelTypeName, _
+                                            gAcctInfo.AccountName)
+        ' The Long result is converted to Boolean, so any nonzero return raises the error.
+        If retVal Then Err.Raise(-2147214801)
+    End Function
+
 End Class

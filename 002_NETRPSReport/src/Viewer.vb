@@ -847,4 +847,165 @@ On_Resume:
 
 #End Region
 
+    Private Sub LBoxParam_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LBoxParam.SelectedIndexChanged
+        Try
+            gbSecPasscode = False
+            ' Reset on every selection, so the flag holds only while the entry whose text equals
+            ' the appended secondary passcode title is selected.
+            If LBoxParam.SelectedItem = gsSecPasscode Then gbSecPasscode = True
+
+            ' Suppression is set once per report object, so a section with no objects is left as
+            ' it was.
+            For i As Integer = 0 To masterReport.ReportDefinition.Sections.Count - 1
+                For j As Integer = 0 To masterReport.ReportDefinition.Sections(i).ReportObjects.Count - 1
+                    masterReport.ReportDefinition.Sections(i).SectionFormat.EnableSuppress = True  'hide all the sections
+                Next
+            Next
+            ' This must follow the loop above. The header and footer are re-shown here, and the
+            ' chosen layout section is un-suppressed further down.
+            masterReport.Section2.SectionFormat.EnableSuppress = False  'enable visibility of titleheader
+            masterReport.Section5.SectionFormat.EnableSuppress = False 'enable visibility of footer
+
+            'Call the appropriate routine here depending on the selected Item in a List
+            PanelReportsTable.Clear()
+
+            'CHECK ON MASTERREPORT VALUE IN THE DATABASE AND CALL THE APPROPRIATE REPORT
+            Dim lReportsTableSize As Long = DisplayReport(gcolMasterReports(LBoxParam.SelectedIndex + 1), PanelReportsTable)
+
+            ' With no rows, the previous report, tab name and page count stay as they were, and
+            ' nothing is logged.
+            If PanelReportsTable.Rows.Count > 0 Then
+                ' The first row's Designer value picks the layout for the whole table and is
+                ' compared in upper case. A value matching no Case leaves only the header and
+                ' footer visible, with no subreport bound.
+                Dim strMaster As String = PanelReportsTable.Rows(0)("Designer").ToUpper.ToString()
+                Select Case strMaster
+                    ' Several values share a layout. Both 2COL values use
+                    ' ReportMasterTemplate.rpt, 6COL_HALFPAGE and ACRFUNCTIONLIST use the 9-column
+                    ' subreport, ACRHOLIDAYINDEXES uses the 5-column one, and 10COL_FULLPAGE uses
+                    ' the 11-column one.
+                    Case "5COL_FULLPAGE"
+                        masterReport.D_5Col_Fullpage.SectionFormat.EnableSuppress = False 'show 5column
+                        masterReport.OpenSubreport("FiveColumnReport.rpt").SetDataSource(PanelReportsTable)
+                    Case "2COL_HALFPAGE"
+                        masterReport.DetailSection5.SectionFormat.EnableSuppress = False 'show 2colum
+                        masterReport.OpenSubreport("ReportMasterTemplate.rpt").SetDataSource(PanelReportsTable)
+
+                    Case "9COL_FULLPAGE"
+                        masterReport.D_9Col_Fullpage.SectionFormat.EnableSuppress = False 'show 9column
+                        masterReport.OpenSubreport("9Col_FullPage.rpt").SetDataSource(PanelReportsTable)
+                    Case "6COL_HALFPAGE" 'obsolte from 8.0
+                        masterReport.D_9Col_Fullpage.SectionFormat.EnableSuppress = False 'show 9column
+                        masterReport.OpenSubreport("9Col_FullPage.rpt").SetDataSource(PanelReportsTable)
+                    Case "7COL_FULLPAGE"
+                        masterReport.D_7Col_Fullpage.SectionFormat.EnableSuppress = False 'show 7column
+                        masterReport.OpenSubreport("7Col_FullPage.rpt").SetDataSource(PanelReportsTable)
+                    Case "2COL_FULLPAGE"
+                        masterReport.DetailSection5.SectionFormat.EnableSuppress = False 'show 2colum
+                        masterReport.OpenSubreport("ReportMasterTemplate.rpt").SetDataSource(PanelReportsTable)
+                    Case "3COL_FULLPAGE"
+                        masterReport.D_3Col_Fullpage.SectionFormat.EnableSuppress = False 'show 3column
+                        masterReport.OpenSubreport("3Col_FullPage.rpt").SetDataSource(PanelReportsTable)
+                    Case "10COL_FULLPAGE"
+                        masterReport.D_11Col_Fullpage.SectionFormat.EnableSuppress = False 'show 11column
+                        masterReport.OpenSubreport("11Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                    Case "11COL_FULLPAGE"
+                        masterReport.D_11Col_Fullpage.SectionFormat.EnableSuppress = False 'show 11column
+                        masterReport.OpenSubreport("11Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                    Case "12COL_FULLPAGE"
+                        masterReport.D_12Col_Fullpage.SectionFormat.EnableSuppress = False 'show 12column
+                        masterReport.OpenSubreport("12Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                    Case "13COL_FULLPAGE"
+                        masterReport.D_13Col_Fullpage.SectionFormat.EnableSuppress = False 'show 13column
+                        masterReport.OpenSubreport("13Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                    Case "14COL_FULLPAGE"
+                        masterReport.D_14Col_Fullpage.SectionFormat.EnableSuppress = False 'show 14column
+                        masterReport.OpenSubreport("14Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                        'SPECIAL CASE REPORTS INCLUDED IN THIS LIST
+                    Case "ACRHOLIDAYINDEXES" '5
+                        masterReport.D_5Col_Fullpage.SectionFormat.EnableSuppress = False 'show 5column
+                        masterReport.OpenSubreport("FiveColumnReport.rpt").SetDataSource(PanelReportsTable)
+                    Case "ACRPOINTASSIGNMENTS" '6 OBSOLTE
+                        masterReport.D_PointsAssignment.SectionFormat.EnableSuppress = False 'show point assignments
+                        masterReport.OpenSubreport("PointAssignments.rpt").SetDataSource(PanelReportsTable)
+                    Case "17COL_FULLPAGE"
+                        masterReport.D_17Col_Fullpage.SectionFormat.EnableSuppress = False 'show 17column
+                        masterReport.OpenSubreport("17Col_Fullpage.rpt").SetDataSource(PanelReportsTable)
+                    Case "ACR9412_B1_SUB_SITECODES" '169
+                        masterReport.D_9412_SUB_SiteCodes.SectionFormat.EnableSuppress = False
+                        masterReport.OpenSubreport("9412_SUB_SiteCodes.rpt").SetDataSource(PanelReportsTable)
+                    Case "ACR9412_B1_SUB_PASSCODES" '170
+                        masterReport.D_9412_Passcodes.SectionFormat.EnableSuppress = False
+                        masterReport.OpenSubreport("9412_SUB_Passcodes.rpt").SetDataSource(PanelReportsTable)
+                    Case "ACRFUNCTIONLIST"
+                        masterReport.D_9Col_Fullpage.SectionFormat.EnableSuppress = False
+                        masterReport.OpenSubreport("9Col_FullPage.rpt").SetDataSource(PanelReportsTable)
+                End Select
+
+                ' Header text objects are refreshed before the report is handed to the viewer.
+                SetMasterReportDataFields()
+                CrystalReportViewer1.ReportSource = masterReport
+                ' The designer leaves the viewer hidden until a report is shown.
+                CrystalReportViewer1.Visible = True
+                'BEFORE SETTING THE NEW TITLE NAME OF THE TAB AS A TITLE MEMBER OF THE REPORT SUPPLY ITS PREVIOUS 
+                'NAME OF THE TAB AND FINALLY ASSIGN THAT TITLE VALUE TO THE NEW TAB NAME
+                ReplaceReportName(CrystalReportViewer1, TAB_NAME, LBoxParam.SelectedItem)
+                TAB_NAME = LBoxParam.SelectedItem.ToString()
+
+                ' Relies on the viewer's internal child order: Controls(0) must be the PageView
+                ' and Controls(5) the StatusBar, as in the other report windows. If the viewer
+                ' arranges its controls differently, these implicit casts throw, and the Catch
+                ' below handles it.
+                Dim PagView As CrystalDecisions.Windows.Forms.PageView = CrystalReportViewer1.Controls(0)
+                Dim geta As Integer = PagView.GetLastPageNumber
+                ' Kept for CallGOTO, which clamps page requests to this count.
+                totalpages = geta
+                Dim statuspanel As System.Windows.Forms.StatusBar = CrystalReportViewer1.Controls(5)
+                Dim statbarpanelcollec As System.Windows.Forms.StatusBar.StatusBarPanelCollection
+                Dim statbarpanel As System.Windows.Forms.StatusBarPanel
+                statbarpanelcollec = statuspanel.Panels
+                statbarpanel = statbarpanelcollec.Item(1)
+                ' Shows the label followed by the last page number, e.g. the label then 12 for a
+                ' 12-page report.
+                statbarpanel.Text = ReportText(586) & geta.ToString
+
+                'Event Logging
+                Dim logHashStr As String = "'" + gAcctInfo.AccountName + " - " + TAB_NAME + "' " + ReportText(1004)
+                Dim result As Long = goClientCallback.CallBack(33S, _
+                                                               String.Empty, _
+                                                               logHashStr, _
+                                                               gAcctInfo.PanelGUID, _
+                                                               gAcctInfo.PanelTypeName, _
+                                                               gAcctInfo.AccountName)
+                If result <> 0 Then
+                    Err.Raise(vbObjectError + 6703)
+                End If
+            End If
+        Catch ex As Exception
+            ' Every failure in this handler, including a nonzero logging result, ends here and is
+            ' shown, as a failed load is.
+            MessageBox.Show(ex.Message.ToString)
+        End Try
+    End Sub
+
+    Private Sub PrintReport()
+        Try
+            CrystalReportViewer1.PrintReport()
+
+            'Event Logging
+            Dim logHashStr As String = "'" + gAcctInfo.AccountName + " - " + gAcctInfo.Title + "' " + ReportText(1001) + " Printer"
+            Dim result As Long = goClientCallback.CallBack(34S, _
+                                                           String.Empty, _
+                                                           logHashStr, _
+                                                           gAcctInfo.PanelGUID, _
+                                                           gAcctInfo.AccountName)
+            ' A nonzero result raises, but the empty Catch discards it, as it does any printing
+            ' error, so the user sees nothing.
+            If result <> 0 Then
+                Err.Raise(vbObjectError + 6703)
+            End If
+        Catch
+        End Try
+    End Sub
+
 End Class

@@ -81,4 +81,29 @@ Module modDbObj
     Public Const DB_STRING_2 As String = "'" & vbCrLf & Chr(3) & "DB_PASSWORD_PLACEHOLDER" & Chr(2) & "'"
     Public DB_STRING As String
 
+    ''' <summary>
+    ''' The report database (Master_Report, Sub_Report, PANELNOTES, CustomTextDetails) in the
+    ''' gPIFDataDir folder.
+    ''' </summary>
+    Private Const REPORT_DB As String = "RPSReports.db"
+
+    ''' <summary>
+    ''' Opens the report database that holds the table sTable; 0, or the error number.
+    ''' </summary>
+    Public Function OpenSecureDB(ByVal sTable As String, ByRef db As DAO.Database, ByVal bReadOnly As Boolean) As Integer
+        On Error GoTo ErrorHandler
+        db = DAODBEngine_definst.OpenDatabase(gPIFDataDir & "\" & REPORT_DB, False, bReadOnly)
+        Exit Function
+ErrorHandler:
+        OpenSecureDB = Err.Number
+    End Function
+
+    ''' <summary>
+    ''' Creates the database object that opens the recordsets.
+    ''' </summary>
+    Public Function InitDbObj() As Integer
+        gDbObj = New dbObj.clsDListClass
+        Return SUCCESS
+    End Function
+
 End Module

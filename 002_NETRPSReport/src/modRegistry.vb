@@ -152,4 +152,24 @@ Module modRegistry
     ''' </summary>
     Public Const CURRENT_USER_PATH As String = "Software\Ixdalin\RPS\"
 
+    ''' <summary>
+    ''' The result code of a call that succeeded.
+    ''' </summary>
+    Public Const ERROR_SUCCESS As Integer = 0
+
+    ''' <summary>
+    ''' A value of HKEY_LOCAL_MACHINE\Software\Ixdalin\sRoot\sSection, or sDefault when there is none.
+    ''' </summary>
+    Public Function ReadFromRegistry(ByVal sRoot As String, ByVal sSection As String, ByVal sKey As String, ByVal sDefault As String) As String
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(LOCAL_MACHINE_PATH & sRoot & "\" & sSection)
+            Return If(key Is Nothing, sDefault, CStr(key.GetValue(sKey, sDefault)))
+        End Using
+    End Function
+
+    Public Sub WriteToRegistry(ByVal sRoot As String, ByVal sSection As String, ByVal sKey As String, ByVal sValue As String)
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(LOCAL_MACHINE_PATH & sRoot & "\" & sSection)
+            key.SetValue(sKey, sValue)
+        End Using
+    End Sub
+
 End Module

@@ -82,7 +82,7 @@ Module modReporterFunctions
             Err.Raise(vbObjectError + 6601)
         End If
 
-        sSQL = "SELECT MR_ID, LIST_INDEX, LIST_TEXT_ID, TITLE_TEXT_ID FROM Master_Report WHERE PANEL_TYPE_ID = " & lPanelType & "AND APP_MODE = " & CStr(gAppMode) & " ORDER BY LIST_INDEX"
+        sSQL = "SELECT MR_ID, LIST_INDEX, LIST_TEXT_ID, TITLE_TEXT_ID FROM Master_Report WHERE PANEL_TYPE_ID = " & lPanelType & " AND APP_MODE = " & CStr(gAppMode) & " ORDER BY LIST_INDEX"
         lRetVal = modDbObj.gDbObj.CreateDynaWise(db, rs, sSQL, 2, "Reporter", 4)
         If lRetVal <> ERROR_SUCCESS Then
             Err.Raise(vbObjectError + 6301)
@@ -925,7 +925,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' Stores a 2 x 2 array in which only cell (1, 1) is set. The text depends only on the panel
-    ''' family, not on which of the two legend keys asked for it. pfRadx6412 gets 1601, the four
+    ''' family, not on which of the two legend keys asked for it. pfSelneren6412 gets 1601, the four
     ''' 7240 families get 1602, and any other family gets an empty string.
     ''' </summary>
     Private Function ReadSeeLegendData(ByRef colData As Collection, ByRef sDataKey As String) As Integer
@@ -947,7 +947,7 @@ ErrorHandler:
 
         ReadSeeLegendData = 0
         Select Case gAcctInfo.Family
-            Case modGlobals.PanelFamilies.pfRadx6412
+            Case modGlobals.PanelFamilies.pfSelneren6412
                 sHeader = ReportText(1601)
             Case modGlobals.PanelFamilies.pfDS7240
                 sHeader = ReportText(1602)
@@ -1528,7 +1528,7 @@ ErrorHandler:
         Dim lID1 As Integer
 
         Select Case gAcctInfo.Family
-            Case modGlobals.PanelFamilies.pfRadx6412
+            Case modGlobals.PanelFamilies.pfSelneren6412
                 Select Case lID
                     Case 1 : lID1 = 1102 : ReportText_OFTypes = ReportText(lID1) 'Label
                     Case 2 : lID1 = 1104 : ReportText_OFTypes = ReportText(lID1) 'Rly Brds
@@ -1770,7 +1770,7 @@ ErrorHandler:
         Dim lID2 As Integer
 
         Select Case gAcctInfo.Family
-            Case modGlobals.PanelFamilies.pfRadx6412
+            Case modGlobals.PanelFamilies.pfSelneren6412
                 Select Case lID
                     Case 1 : lID2 = 1305 : ReportText_ZonePointTypes = ReportText(lID2) 'Type 1
                     Case 2 : lID2 = 1312 : ReportText_ZonePointTypes = ReportText(lID2) 'Type 3
@@ -1838,7 +1838,7 @@ ErrorHandler:
         Dim lID2 As Integer
 
         Select Case gAcctInfo.Family
-            Case modGlobals.PanelFamilies.pfRadx6412
+            Case modGlobals.PanelFamilies.pfSelneren6412
                 Select Case lID
                     Case 1 : lID2 = 1405 : ReportText_KeyswitchOptions = ReportText(lID2) 'Exception
                     Case 2 : lID2 = 1407 : ReportText_KeyswitchOptions = ReportText(lID2) 'Verify Time
@@ -2049,10 +2049,11 @@ ErrorHandler:
         iNumSubReports = objMaster.mcolSubReports.Count
         For iNum = 1 To iNumSubReports
             objSubReport = CType(objMaster.mcolSubReports.Item(iNum), clsSub)
-            ' The second pass looks up every sub report by its page ID as a string. Each one
-            ' therefore needs an array stored under that key by the first pass, and a missing key
-            ' raises.
-            vArrData = gcolReportData.Item(objSubReport.mlPageID.ToString)
+            ' The second pass looks up every sub report under the key the first pass stored it
+            ' with: a special case under its special-case ID, a property page under its page ID.
+            sDataKey = objSubReport.mlPageID.ToString
+            If objSubReport.msSpecialCaseID Like "SPECIAL_CASE_*" Then sDataKey = objSubReport.msSpecialCaseID
+            vArrData = gcolReportData.Item(sDataKey)
 
             ' The arrays are used from index 1. Row 0 and column 0 are skipped, and array column n
             ' goes to table column ordinal n.
@@ -2074,8 +2075,8 @@ ErrorHandler:
                         rowCurrent(iCol) = vArrData(iRow, iCol).ToString.Insert(0, "@")
                     End If
                 Next iCol
-                rowCurrent("Designer") = CStr(objMaster.mcolSubReports.Item(iNumSubReports).msDesignerID)
-                rowCurrent("Position") = CStr(objMaster.mcolSubReports.Item(iNumSubReports).msPosition)
+                rowCurrent("Designer") = CStr(objSubReport.msDesignerID)
+                rowCurrent("Position") = CStr(objSubReport.msPosition)
 
                 PanelTable.AddReportSetRow(rowCurrent)
             Next iRow
