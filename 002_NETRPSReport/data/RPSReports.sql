@@ -15,7 +15,7 @@ INSERT INTO Master_Report VALUES (3, 25, 0, 3, 550, 550);
 INSERT INTO Master_Report VALUES (4, 25, 0, 4, 1201, 1201);
 INSERT INTO Sub_Report VALUES (1, 100, '', 1, 'Left', '2COL_FULLPAGE');
 INSERT INTO Sub_Report VALUES (2, 200, '', 1, 'Left', '5COL_FULLPAGE');
-INSERT INTO Sub_Report VALUES (2, 0, 'SPECIAL_CASE_Zone_Pt_Notes', 2, 'Left', '5COL_FULLPAGE');
+INSERT INTO Sub_Report VALUES (2, 0, 'SPECIAL_CASE_Zone_Pt_Notes', 2, 'Left', '2COL_FULLPAGE');
 INSERT INTO Sub_Report VALUES (3, 300, '', 1, 'Left', '5COL_FULLPAGE');
 INSERT INTO Sub_Report VALUES (4, 0, 'SPECIAL_CASE_OF_Types', 1, 'Left', '3COL_FULLPAGE');
 

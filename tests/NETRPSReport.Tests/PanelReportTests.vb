@@ -8,6 +8,9 @@ Imports NET_RPSReport
 Public Class PanelReportTests
     Private Const PANEL As String = "A1B2C3D4-0000-4000-8000-000000006412"
 
+    ''' <summary>The host's one reporter (a finalized reporter releases the report's shared objects).</summary>
+    Private Shared ReadOnly reporter As Object = CreateObject("clsReporter_NET.clsReporter")
+
     ''' <summary>The program folder, where the report loads the PIF assembly from, ends in a separator
     ''' (the program's path is joined to it as is); the test runner's domain is set up without one.</summary>
     Shared Sub New()
@@ -31,7 +34,6 @@ Public Class PanelReportTests
     ''' <summary>Starts the panel report of the panel and works its windows with the steps; the
     ''' Start function's result. Whatever is still shown after the steps (or a failed one) is closed.</summary>
     Private Shared Function RunPanelReport(ByVal panelGuid As String, ByVal callback As HostCallback, ByVal ParamArray steps() As Func(Of Boolean)) As Object
-        Dim reporter As Object = CreateObject("clsReporter_NET.clsReporter")
         Dim host As Object = callback
         reporter.CallBack(host)
         reporter.PanelGUID = panelGuid
@@ -120,7 +122,10 @@ Public Class PanelReportTests
                 Assert.Equal({"Account Setup & Info Reports", "Zone Points Reports", "User Passcodes", "Output Functions", "Secure User Passcodes"},
                              Reports().Items.Cast(Of String)())
                 Assert.True(Showing("North Alarm Service"))
-                Reports().SelectedIndex = 3
+                Later(Sub() Reports().SelectedIndex = 3)
+                Return True
+            End Function,
+            Function()
                 Assert.Equal("Total Pages: 3", Status(1))
                 Click("BtnNext")
                 Assert.Equal("Current Page No.: 2", Status(0))
@@ -165,5 +170,54 @@ Public Class PanelReportTests
             End Function)
         Assert.Equal(0, CInt(result))
         Assert.Equal({"33 'Harbor Street Bakery - Account Setup & Info Reports' viewed", "33 'Harbor Street Bakery - Output Functions' viewed"}, callback.Calls)
+    End Sub
+
+    <Fact>
+    Public Sub PanelReport_ShowsEachSubReportOfTheMasterInTheLayoutOfItsFirstRow()
+        Dim result As Object = RunPanelReport(PANEL, New HostCallback,
+            Function() Loaded(),
+            Function()
+                Later(Sub() Reports().SelectedIndex = 1)
+                Return True
+            End Function,
+            Function()
+                ' The points (a pivoted page: points down, parameters across, choices by name)
+                ' and the zone/point notes (a special case) in the points' five-column layout.
+                Assert.True(Showing("Point Text"))
+                Assert.True(Showing("Delay       2     45"))
+                Assert.True(Showing("Garage door contact replaced in May."))
+                Later(Sub() Reports().SelectedIndex = 2)
+                Return True
+            End Function,
+            Function()
+                ' The passcode report, and its secure copy with the passcodes masked.
+                Assert.True(Showing("Anna       5678"))
+                Later(Sub() Reports().SelectedIndex = 4)
+                Return True
+            End Function,
+            Function()
+                Assert.True(Showing("Secure Passcodes"))
+                Assert.True(Showing("Anna       ****"))
+                Assert.False(Showing("5678"))
+                Shown(Of Viewer)().Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+    End Sub
+
+    <Fact>
+    Public Sub PanelReport_OfAPanelTheDatabaseDoesNotHold_IsShownAndLoggedAsAnError()
+        Dim log As String = Nothing
+        Dim result As Object = RunPanelReport("00000000-0000-0000-0000-000000000001", New HostCallback,
+            Function()
+                Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                If box Is Nothing Then Return False
+                log = modGlobals.gErrObj.AppErrorFile
+                box.Close()
+                Return True
+            End Function)
+        Assert.Equal(vbObjectError + 6003, CInt(result))
+        Assert.Null(Shown(Of Viewer)())
+        Assert.EndsWith("Error " & (vbObjectError + 6003) & " in clsReporter.IReports_StartPanelReport: Application-defined or object-defined error.", IO.File.ReadAllLines(log).Last())
     End Sub
 End Class
