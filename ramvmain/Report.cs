@@ -29,8 +29,6 @@ namespace ramvmain
 
         public static int Run(string[] args)
         {
-            // The reporter's assembly is loaded before its ProgId is looked up.
-            typeof(NET_RPSReport.clsReporter).Assembly.GetName();
             IReports reporter = (IReports)Interaction.CreateObject("clsReporter_NET.clsReporter");
             object callback = new Callback();
             reporter.CallBack(ref callback);
