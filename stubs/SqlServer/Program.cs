@@ -47,7 +47,7 @@ class Session(TcpClient client, Database db)
                     Send(o.ToArray());
                 }
             }
-            catch (Exception e) when (e is IOException or InvalidDataException)
+            catch (Exception e)
             {
                 Console.Error.WriteLine($"SQL Server stand-in: {e.Message}");
             }
