@@ -60,9 +60,10 @@ namespace BRATEZAGlobalSettings.Tests
         }
 
         [Fact]
-        public void DatabaseCheckNeedsTheDatFolderAndTheAuditFile()
+        public void SqlSettingsAreSetAndTheDatabaseCheckNeedsTheDatFolderAndTheAuditFile()
         {
             Assert.Equal("ODBC", CGlobalSettings.GetFolderValue(FolderType.DBType));
+            Assert.True(CUtility.CheckSQLSettings());
             Directory.CreateDirectory(CGlobalSettings.GetTempDATFolder());
             Directory.CreateDirectory(CGlobalSettings.GetFolderValue(FolderType.Audit));
             string audit = CGlobalSettings.GetFolderValue(FolderType.Audit) + "\\" + CGlobalSettings.AuditName;
