@@ -10,8 +10,25 @@ GO
 CREATE TABLE DAT (GUID uniqueidentifier, Data nvarchar(max));
 CREATE TABLE DefaultDat (PanelTypeID int, Data nvarchar(max));
 GO
--- 004 clsCreateAccountBackup.
-CREATE TABLE Panel (GUID uniqueidentifier, paneltype int, ConnectionType int, is_remote_user_supported bit, ROMRevision nvarchar(50));
+-- 004 clsCreateAccountBackup and BRATEZA.DataBaseManager.CDatabaseManager: an account is a Panel row.
+CREATE TABLE Panel (GUID uniqueidentifier, paneltype int, ConnectionType int, is_remote_user_supported bit, ROMRevision nvarchar(50), Name nvarchar(100), PanelSource int, PifDataFile nvarchar(100), Template nvarchar(50), AccountID nvarchar(100));
+GO
+-- 004 FirmwareUpdate: the firmware library (data: the record as CCrypt encrypts it) and its groups
+-- (Firmware_Type PNL or MOD; a module group names the panel group it belongs to in ParentGroupId).
+CREATE TABLE Firmware (GUID nvarchar(50), FileName nvarchar(100), Version nvarchar(20), Description nvarchar(100), GroupId int, data nvarchar(max));
+CREATE TABLE PanelGroup (GroupId int, Display_Name nvarchar(50), Firmware_Type nchar(3), ParentGroupId int);
+-- The panel types (PIF data file, cellular and cloud support) and the accounts' related rows.
+CREATE TABLE Panels (PanelTypeID int, PIFDataFile nvarchar(100), IsCellularSupported bit, IsCloudSupported bit);
+CREATE TABLE Settings (FileID int);
+INSERT INTO Settings (FileID) VALUES (0);
+CREATE TABLE Areas (PanelGUID uniqueidentifier, AreaNumber int, AccountID nvarchar(100));
+CREATE TABLE Cellular (PanelGUID nvarchar(50), MEID nvarchar(50), PhoneNumber nvarchar(50), IPAddress nvarchar(50), Port int, UseVPN bit);
+CREATE TABLE PanelCloud (PanelCloudID integer PRIMARY KEY, AccountGUID nvarchar(50), PanelID nvarchar(50), RSCToken nvarchar(250), IsRegistered nvarchar(10), IsConnected nvarchar(10), LicenseExpiration nvarchar(50), LastStatusDateTime nvarchar(50));
+CREATE TABLE UOM (GUID uniqueidentifier, PanelID int, ActionMask int, UOMZoneOffset int);
+CREATE TABLE WorklistAreaMapping (WorkListGUID uniqueidentifier, PanelGUID uniqueidentifier);
+CREATE TABLE PanelNotes (PanelGUID uniqueidentifier, NoteTypeID int, NoteHeader nvarchar(100), Memo nvarchar(max));
+CREATE TABLE PanelInfo (GUID uniqueidentifier, Family nvarchar(20), Data nvarchar(max));
+CREATE TABLE NAV7 (PanelTypeID int, Data nvarchar(max));
 GO
 -- 007 frmHistory.
 CREATE TABLE History (PanelGUID uniqueidentifier, PanelName nvarchar(100), EventID int, EventDate datetime, EventTime datetime, CreateDate datetime, AccountNum nvarchar(50), AreaNum nvarchar(50), Details nvarchar(max));
