@@ -64,13 +64,13 @@ namespace Rps.PanelInfoDriver
 
                 switch (entityType)
                 {
-                    case EntityTypes.Area:
+                    case EntityTypes.Areas:
                         areas =  pifDriver.GetAreasText(panel.DatAsBytes);
                         break;
-                    case EntityTypes.Door:
+                    case EntityTypes.Doors:
                         areas = pifDriver.GetDoorsText(panel.DatAsBytes);
                         break;
-                    case EntityTypes.Output:
+                    case EntityTypes.Outputs:
                         areas = pifDriver.GetOutputsText(panel.DatAsBytes);
                         break;
                 }

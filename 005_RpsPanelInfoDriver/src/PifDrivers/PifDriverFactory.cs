@@ -39,11 +39,9 @@ namespace Rps.PanelInfoDriver.PifDrivers
 
                     return new PifFormat2Driver();
 
+                // PIF format 5 (D9412A, D9412PlusA) has no driver, so these are not supported.
                 case ProductIds.D9412A:
                 case ProductIds.D9412PlusA:
-                    return new PifFormat5Driver();
-
-
                 default:
                     throw new NotSupportedException(string.Format("ProductId {0} not supported by this driver", productId));
             }
