@@ -41,7 +41,6 @@ namespace RPSCloud
 					}
 					WebRequest.DefaultWebProxy = proxy;
 				}
-				// The request was made before the proxy was set up and keeps the one of that time.
 				request.Proxy = WebRequest.DefaultWebProxy;
 				using (HttpWebResponse response = request.GetResponse() as HttpWebResponse)
 				{
