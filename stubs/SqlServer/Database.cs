@@ -94,6 +94,9 @@ class Database
             {
                 Guid g => g.ToString().ToUpperInvariant(),
                 DateTime t => t.ToString("yyyy-MM-dd HH:mm:ss.fff", Invariant),
+                // SQLite's binding of a long string stops at its first NUL: such text goes in as its
+                // UTF-8 bytes and is read back as text (Convert).
+                string text when text.Contains('\0') => System.Text.Encoding.UTF8.GetBytes(text),
                 _ => value,
             });
         var results = new List<Result>();
@@ -183,6 +186,6 @@ class Database
         Kind.DateTime => DateTime.Parse((string)value, Invariant),
         Kind.Guid => Guid.Parse((string)value),
         Kind.Binary => value as byte[] ?? System.Text.Encoding.Unicode.GetBytes(System.Convert.ToString(value, Invariant)),
-        _ => value as string ?? System.Convert.ToString(value, Invariant),
+        _ => value as string ?? (value is byte[] bytes ? System.Text.Encoding.UTF8.GetString(bytes) : System.Convert.ToString(value, Invariant)),
     };
 }

@@ -174,12 +174,21 @@ class Session(TcpClient client, Database db)
                 _ => new DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(b)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3)),
             };
         }
-        if (type is not (0xA5 or 0xAD or 0xA7 or 0xAF or 0xE7 or 0xEF))
+        if (type is not (0xA5 or 0xAD or 0xA7 or 0xAF or 0xE7 or 0xEF or 0x22 or 0x23 or 0x63))
             throw new SqlError(8016, $"Parameter type 0x{type:X2} is not handled by the stand-in.");
-        int max = U16(d, ref at);
-        if (type is 0xA7 or 0xAF or 0xE7 or 0xEF) at += 5; // collation
+        bool large = type is 0x22 or 0x23 or 0x63; // image, text, ntext: four-byte lengths
+        int max = large ? (at += 4) - 4 : U16(d, ref at);
+        if (type is 0xA7 or 0xAF or 0xE7 or 0xEF or 0x23 or 0x63) at += 5; // collation
         var data = new MemoryStream();
-        if (max == 0xFFFF) // varchar(max) and the like: partially length-prefixed chunks
+        if (large)
+        {
+            int n = BitConverter.ToInt32(d, at);
+            at += 4;
+            if (n == -1) return DBNull.Value;
+            data.Write(d, at, n);
+            at += n;
+        }
+        else if (max == 0xFFFF) // varchar(max) and the like: partially length-prefixed chunks
         {
             at += 8;
             if (BitConverter.ToUInt64(d, at - 8) == ulong.MaxValue) return DBNull.Value;
@@ -195,8 +204,8 @@ class Session(TcpClient client, Database db)
         }
         return type switch
         {
-            0xE7 or 0xEF => Encoding.Unicode.GetString(data.ToArray()),
-            0xA7 or 0xAF => Encoding.Latin1.GetString(data.ToArray()),
+            0xE7 or 0xEF or 0x63 => Encoding.Unicode.GetString(data.ToArray()),
+            0xA7 or 0xAF or 0x23 => Encoding.Latin1.GetString(data.ToArray()),
             _ => data.ToArray(),
         };
     }
