@@ -84,7 +84,7 @@ namespace Rps.PanelInfoDriver.RpsModel
                 c => c.Parameters.AddWithValue("@guid", panelId.ToString()),
                 r => new PanelInfo
                 {
-                    Id = r.GetString(0),
+                    Id = r[0].ToString(),
                     ProductId = r.GetInt32(1),
                     PifStructureVersion = Convert.ToByte(r[2]),
                     // The DAT image is kept as text in the system's ANSI code page (see 012 DatFileOperations).
@@ -136,7 +136,7 @@ namespace Rps.PanelInfoDriver.RpsModel
         {
             return new RpsPanelSummary
             {
-                PanelId = r.GetString(0),
+                PanelId = r[0].ToString(),
                 ProductId = r.GetInt32(1),
                 PanelName = r[2] as string,
                 SupportsWyless = r.GetBoolean(3),
