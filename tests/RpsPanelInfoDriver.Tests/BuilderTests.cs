@@ -9,6 +9,7 @@ using Ixdalin.CertMakerComponent.Api.Exceptions;
 using Ixdalin.Core.Enumerations;
 using Ixdalin.RSC.Certificates;
 using ServiceStack;
+using BRATEZA.Tests;
 using Xunit;
 
 namespace RpsPanelInfoDriver.Tests
@@ -17,7 +18,7 @@ namespace RpsPanelInfoDriver.Tests
     [Collection("RPS database")]
     public class BuilderTests
     {
-        private readonly Builder _builder = new Builder(PanelSystems.Rps, Db.ConnectionString, "RPS");
+        private readonly Builder _builder = new Builder(PanelSystems.Rps, Rows.ConnectionString, "RPS");
 
         private static CertificateParameters Parameters()
         {
@@ -34,7 +35,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void PanelDetailTellsWhatEachConnectionLacks()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image(), "Detail Street", proxyIp: null, cloudToken: null, remoteUsers: true);
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image(), "Detail Street", proxyIp: null, cloudToken: null, remoteUsers: true);
 
             var detail = _builder.GetPanelDetail(panel, Mode2ConnectionUsers.RemoteSecurityControl);
 
@@ -50,7 +51,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void PanelUsersAreTheEligibleOnesByName()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image());
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image());
 
             Assert.Equal(new[] { "Bea", "Dan" }, _builder.GetPanelUsers(panel).Select(u => u.UserName));
         }
@@ -58,11 +59,11 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void ConnectionSupportFollowsTheProductsProtocolAndConnections()
         {
-            var dat = Db.Format2Image();
+            var dat = Rows.Format2Image();
             PifDriverTests.Put(dat, 4847, "Disabled");
-            string dh = Db.AddPanel(ProductIds.D9412V4, 0, dat);
-            string udp = Db.AddPanel(ProductIds.D9412, 0, dat, dataLock: null);
-            string noCellular = Db.AddPanel(ProductIds.D7412G, 0, new byte[69339]);
+            string dh = Rows.AddPanel(ProductIds.D9412V4, 0, dat);
+            string udp = Rows.AddPanel(ProductIds.D9412, 0, dat, dataLock: null);
+            string noCellular = Rows.AddPanel(ProductIds.D7412G, 0, new byte[69339]);
 
             Assert.Empty(_builder.DetermineNetworkSupport(dh, Mode2ConnectionUsers.RemoteSecurityControl).MissingInformation);
             Assert.Equal(ErrorCodes.RemoteConnectionDisabled, Assert.Single(_builder.DetermineNetworkSupport(dh, Mode2ConnectionUsers.Automation).MissingInformation));
@@ -75,7 +76,7 @@ namespace RpsPanelInfoDriver.Tests
         public void TheProfileIsTheEncryptedCertificateOfThePanelsConnectionsUsersAndEntities()
         {
             _builder.SaveDealer(new DealerInfo { Name = "Alarm Co", PhoneNumber = "555-0100" });
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image(), "Profile Street");
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image(), "Profile Street");
             var parameters = Parameters();
             parameters.EnableWylessConnection = parameters.EnableCloudConnection = true;
             parameters.AuthorizedPanelUsers = _builder.GetPanelUsers(panel).Take(1).ToList();
@@ -115,8 +116,8 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void AProfileNeedsADealer()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image());
-            Db.Execute("DELETE FROM Dealer");
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image());
+            Db.Run("DELETE FROM Dealer");
 
             var e = Assert.Throws<CreateCertificateException>(() => _builder.CreateCertificate(panel, Parameters()));
 
@@ -137,7 +138,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void SummariesAndSupportedProductsComeThroughTheDriver()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, new byte[0], "Listed Street");
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, new byte[0], "Listed Street");
 
             Assert.Equal("Listed Street", _builder.GetSummaries().Single(s => s.PanelId == panel).PanelName);
             Assert.Null(_builder.GetSummary(Guid.NewGuid()));

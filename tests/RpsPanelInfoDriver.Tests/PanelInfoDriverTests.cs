@@ -9,6 +9,7 @@ using DalleLixInfo.DriverInterfaces.Model;
 using Ixdalin.Core.Enumerations;
 using Rps.PanelInfoDriver.RpsModel;
 using ServiceStack;
+using BRATEZA.Tests;
 using Xunit;
 
 namespace RpsPanelInfoDriver.Tests
@@ -17,7 +18,7 @@ namespace RpsPanelInfoDriver.Tests
     [Collection("RPS database")]
     public class PanelInfoDriverTests
     {
-        private readonly IPanelInfoDriver _driver = new Rps.PanelInfoDriver.PanelInfoDriver(new RpsRepository(Db.ConnectionString));
+        private readonly IPanelInfoDriver _driver = new Rps.PanelInfoDriver.PanelInfoDriver(new RpsRepository(Rows.ConnectionString));
 
         private static T Decrypt<T>(string info)
         {
@@ -36,27 +37,27 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void ACertMakerNeedsTheFunctionsSecurityLevel()
         {
-            Db.Execute("INSERT INTO Operator (UserName, Password, SecurityLevel) VALUES ('chief', 'pw', 15), ('clerk', 'pw', 3)");
+            Db.Run("INSERT INTO Operator (UserName, Password, SecurityLevel) VALUES ('chief', 'pw', 15), ('clerk', 'pw', 3)");
 
             Assert.True(_driver.ValidateAsCertMaker("chief", "pw"));
             Assert.False(_driver.ValidateAsCertMaker("chief", "wrong"));
             Assert.False(_driver.ValidateAsCertMaker("clerk", "pw"));
 
-            Db.Execute("INSERT INTO SecurityLevelSettings (FunctionID, MinLevel) VALUES (40, 3)");
+            Db.Run("INSERT INTO SecurityLevelSettings (FunctionID, MinLevel) VALUES (40, 3)");
             try
             {
                 Assert.True(_driver.ValidateAsCertMaker("clerk", "pw"));
             }
             finally
             {
-                Db.Execute("DELETE FROM SecurityLevelSettings");
+                Db.Run("DELETE FROM SecurityLevelSettings");
             }
         }
 
         [Fact]
         public void AreasDoorsAndOutputsComeFromThePanelsDatImage()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image());
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image());
 
             var entities = _driver.GetPanelEntities(panel, new List<EntityTypes> { EntityTypes.Areas, EntityTypes.Doors, EntityTypes.Outputs });
 
@@ -69,8 +70,8 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void SummariesHoldThePanelsOfSupportedProducts()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, new byte[0], "Summary Street", remoteUsers: true);
-            string unsupported = Db.AddPanel(ProductIds.D9412A, 0, new byte[0]);
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, new byte[0], "Summary Street", remoteUsers: true);
+            string unsupported = Rows.AddPanel(ProductIds.D9412A, 0, new byte[0]);
 
             var summary = _driver.GetPanelSummariesForRemoteSecurityControl().Single(s => s.PanelId == panel);
 
@@ -85,7 +86,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void EligibleUsersHaveAPasscodeAndAnAuthorityAndAreNotUserZero()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image());
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image());
 
             var users = _driver.GetPanelUsersEligibleForRemoteSecurityApplication(panel);
 
@@ -95,8 +96,8 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void ConnectionInfoIsEncryptedJsonWithThePasscodeOfTheUserKind()
         {
-            string panel = Db.AddPanel(ProductIds.D9412, 0, Db.Format2Image());
-            Db.Execute("INSERT INTO CloudWebServices (Url, Port) VALUES ('https://cloud.test', 8443)");
+            string panel = Rows.AddPanel(ProductIds.D9412, 0, Rows.Format2Image());
+            Db.Run("INSERT INTO CloudWebServices (Url, Port) VALUES ('https://cloud.test', 8443)");
             try
             {
                 var udp = Decrypt<UdpConnectionInfo>(_driver.GetUdpConnectionInfo(panel));
@@ -113,14 +114,14 @@ namespace RpsPanelInfoDriver.Tests
             }
             finally
             {
-                Db.Execute("DELETE FROM CloudWebServices");
+                Db.Run("DELETE FROM CloudWebServices");
             }
         }
 
         [Fact]
         public void APasscodeTheFormatLacksEmptiesOrFailsTheConnectionInfo()
         {
-            string panel = Db.AddPanel(ProductIds.D7412G, 0, new byte[69339]);
+            string panel = Rows.AddPanel(ProductIds.D7412G, 0, new byte[69339]);
 
             var dh = Decrypt<DiffieHellmanConnectionInfo>(_driver.GetDiffieHellmanConnectionInfo(panel, Mode2ConnectionUsers.Automation));
 
@@ -132,7 +133,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void TheDealerIsSavedAndReadBack()
         {
-            Db.Execute("DELETE FROM Dealer");
+            Db.Run("DELETE FROM Dealer");
             Assert.Throws<NotFoundException>(() => _driver.GetDealerInfo());
 
             _driver.SaveDealerInfo(new DealerData { Name = "Alarm Co", PhoneNumber = "555-0100", Logo = new byte[] { 1, 2, 3 } });
@@ -146,7 +147,7 @@ namespace RpsPanelInfoDriver.Tests
         [Fact]
         public void AnUnknownPanelOrAProductWithoutADriverEndsInTheDriversException()
         {
-            string noDriver = Db.AddPanel(ProductIds.D9412A, 0, Db.Format2Image());
+            string noDriver = Rows.AddPanel(ProductIds.D9412A, 0, Rows.Format2Image());
             string unknown = Guid.NewGuid().ToString();
 
             Assert.Throws<NotFoundException>(() => _driver.GetUdpConnectionInfo(unknown));

@@ -1,10 +1,10 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using System.Data.SqlClient;
 using System.Text;
 using Ixdalin.Core.Enumerations;
-using Microsoft.Win32;
+using BRATEZA.GlobalSettings;
+using BRATEZA.Tests;
 using Xunit;
 
 namespace RpsPanelInfoDriver.Tests
@@ -19,33 +19,20 @@ namespace RpsPanelInfoDriver.Tests
     {
         public Products()
         {
-            Db.Execute("DELETE FROM Product");
+            Db.Run("DELETE FROM Product");
             foreach (var product in new[] { ProductIds.D9412, ProductIds.D9412V4, ProductIds.D7412G, ProductIds.D9412A, ProductIds.B5512 })
             {
-                Db.Execute("INSERT INTO Product (ProductID, SupportsWyless, SupportsCloud) VALUES (@p0, @p1, @p2)",
+                Db.Run("INSERT INTO Product (ProductID, SupportsWyless, SupportsCloud) VALUES (@p0, @p1, @p2)",
                     (int)product, product != ProductIds.D7412G, product == ProductIds.D9412);
             }
         }
     }
 
-    // The RPS database of the SQL Server stand-in that the test script starts.
-    internal static class Db
+    // Rows of the RPS database in the SQL Server stand-in that the test script starts.
+    internal static class Rows
     {
-        // As 012's GetServerDBConnectString builds it for a SQL login, from the seeded Setup values.
-        public static readonly string ConnectionString = "Server=" +
-            Registry.LocalMachine.OpenSubKey(@"SOFTWARE\Ixdalin\RPS\Setup").GetValue("ConnectionString") + ";Database=RPS;Uid=rps;Pwd=rps;";
-
-        public static void Execute(string sql, params object[] values)
-        {
-            using (var connection = new SqlConnection(ConnectionString))
-            using (var command = new SqlCommand(sql, connection))
-            {
-                for (int i = 0; i < values.Length; i++)
-                    command.Parameters.AddWithValue("@p" + i, values[i] ?? DBNull.Value);
-                connection.Open();
-                command.ExecuteNonQuery();
-            }
-        }
+        // The connection string the host hands to the driver and the builder.
+        public static readonly string ConnectionString = CGlobalSettings.GetServerDBConnectString();
 
         // A panel with its DAT image (kept as text in the ANSI code page, as 012 stores it), its
         // network and cellular settings and its cloud IDs. Returns its GUID.
@@ -53,22 +40,27 @@ namespace RpsPanelInfoDriver.Tests
             string dataLock = "A1B2", string proxyIp = "127.0.0.1", string cloudToken = "token-1", bool remoteUsers = false)
         {
             string guid = Guid.NewGuid().ToString();
-            Execute("INSERT INTO Panel (GUID, ProductID, AccountName, PifStructureVersion, IPAddress, Port, DataLockCode, ProxyIPAddress, ProxyPort, is_remote_user_supported) " +
-                    "VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', 7700, @p4, @p5, 7800, @p6)", guid, (int)product, name, pifVersion, dataLock, proxyIp, remoteUsers);
+            Db.Run("INSERT INTO Panel (GUID, ProductID, AccountName, PifStructureVersion, IPAddress, Port, DataLockCode, ProxyIPAddress, ProxyPort, is_remote_user_supported) " +
+                    "VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', 7700, @p4, @p5, 7800, @p6)", guid, (int)product, name, pifVersion, Or(dataLock), Or(proxyIp), remoteUsers);
             // The SQL Server stand-in keeps a text parameter of more than about 500 characters only up
             // to its first NUL, so the image goes in as parts of 500 characters joined by CONCAT.
             string text = Encoding.Default.GetString(dat);
-            Execute("INSERT INTO DAT (GUID, Data) VALUES (@p0, '')", guid);
+            Db.Run("INSERT INTO DAT (GUID, Data) VALUES (@p0, '')", guid);
             for (int at = 0; at < text.Length; at += 50000)
             {
                 var values = new List<object> { guid };
                 for (int part = at; part < Math.Min(text.Length, at + 50000); part += 500)
                     values.Add(text.Substring(part, Math.Min(500, text.Length - part)));
-                Execute("UPDATE DAT SET Data = CONCAT(Data" + string.Concat(Enumerable.Range(1, values.Count - 1).Select(i => ", @p" + i)) +
+                Db.Run("UPDATE DAT SET Data = CONCAT(Data" + string.Concat(Enumerable.Range(1, values.Count - 1).Select(i => ", @p" + i)) +
                     ") WHERE GUID = @p0", values.ToArray());
             }
-            Execute("INSERT INTO PanelCloud (AccountGUID, PanelID, RSCToken) VALUES (@p0, 'cloud-1', @p1)", guid, cloudToken);
+            Db.Run("INSERT INTO PanelCloud (AccountGUID, PanelID, RSCToken) VALUES (@p0, 'cloud-1', @p1)", guid, Or(cloudToken));
             return guid;
+        }
+
+        private static object Or(string value)
+        {
+            return (object)value ?? DBNull.Value;
         }
 
         // A format 2 (D9412) image: passcodes, users 0-4, areas 1-2, door 1 and output 1.
