@@ -53,11 +53,10 @@ GO
 CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
 SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
 GO
--- 005 RpsPanelInfoDriver (001 reads panels through it): a panel's product, name, DAT format and
--- connection settings, the products' connections, the panels' cloud IDs, the operators and the
--- lowest security level of each function, where the cloud web services are, and the dealer.
+-- 005 RpsPanelInfoDriver (001 reads panels through it; it also reads Panel.Name, DAT and PanelCloud):
+-- a panel's product, DAT format and connection settings, the products' connections, the operators
+-- and the lowest security level of each function, where the cloud web services are, and the dealer.
 ALTER TABLE Panel ADD ProductID int;
-ALTER TABLE Panel ADD AccountName nvarchar(100);
 ALTER TABLE Panel ADD PifStructureVersion tinyint;
 ALTER TABLE Panel ADD IPAddress nvarchar(50);
 ALTER TABLE Panel ADD Port int;
@@ -65,7 +64,6 @@ ALTER TABLE Panel ADD DataLockCode nvarchar(10);
 ALTER TABLE Panel ADD ProxyIPAddress nvarchar(50);
 ALTER TABLE Panel ADD ProxyPort int;
 CREATE TABLE Product (ProductID int, SupportsWyless bit, SupportsCloud bit);
-CREATE TABLE PanelCloud (AccountGUID uniqueidentifier, PanelID nvarchar(50), RSCToken nvarchar(250), IsRegistered bit, IsConnected bit, LicenseExpiration datetime, LastStatusDateTime datetime);
 CREATE TABLE Operator (OperatorGUID uniqueidentifier, UserName nvarchar(50), Password nvarchar(250), SecurityLevel int);
 CREATE TABLE SecurityLevelSettings (FunctionID int, MinLevel int);
 CREATE TABLE CloudWebServices (Url nvarchar(250), Port int);

@@ -16,7 +16,7 @@ namespace Rps.PanelInfoDriver.RpsModel
     public class RpsRepository : IRpsRepository
     {
         private const string SummarySelect =
-            "SELECT p.GUID, p.ProductID, p.AccountName, pr.SupportsWyless, pr.SupportsCloud, p.is_remote_user_supported " +
+            "SELECT p.GUID, p.ProductID, p.Name, pr.SupportsWyless, pr.SupportsCloud, p.is_remote_user_supported " +
             "FROM Panel p INNER JOIN Product pr ON pr.ProductID = p.ProductID WHERE p.ProductID IN ({0})";
 
         private readonly string _connectionString;

@@ -40,7 +40,7 @@ namespace RpsPanelInfoDriver.Tests
             string dataLock = "A1B2", string proxyIp = "127.0.0.1", string cloudToken = "token-1", bool remoteUsers = false)
         {
             string guid = Guid.NewGuid().ToString();
-            Db.Run("INSERT INTO Panel (GUID, ProductID, AccountName, PifStructureVersion, IPAddress, Port, DataLockCode, ProxyIPAddress, ProxyPort, is_remote_user_supported) " +
+            Db.Run("INSERT INTO Panel (GUID, ProductID, Name, PifStructureVersion, IPAddress, Port, DataLockCode, ProxyIPAddress, ProxyPort, is_remote_user_supported) " +
                     "VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', 7700, @p4, @p5, 7800, @p6)", guid, (int)product, name, pifVersion, Or(dataLock), Or(proxyIp), remoteUsers);
             // The SQL Server stand-in keeps a text parameter of more than about 500 characters only up
             // to its first NUL, so the image goes in as parts of 500 characters joined by CONCAT.
