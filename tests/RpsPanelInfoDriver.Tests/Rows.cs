@@ -42,18 +42,7 @@ namespace RpsPanelInfoDriver.Tests
             string guid = Guid.NewGuid().ToString();
             Db.Run("INSERT INTO Panel (GUID, ProductID, Name, PifStructureVersion, IPAddress, Port, DataLockCode, ProxyIPAddress, ProxyPort, is_remote_user_supported) " +
                     "VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', 7700, @p4, @p5, 7800, @p6)", guid, (int)product, name, pifVersion, Or(dataLock), Or(proxyIp), remoteUsers);
-            // The SQL Server stand-in keeps a text parameter of more than about 500 characters only up
-            // to its first NUL, so the image goes in as parts of 500 characters joined by CONCAT.
-            string text = Encoding.Default.GetString(dat);
-            Db.Run("INSERT INTO DAT (GUID, Data) VALUES (@p0, '')", guid);
-            for (int at = 0; at < text.Length; at += 50000)
-            {
-                var values = new List<object> { guid };
-                for (int part = at; part < Math.Min(text.Length, at + 50000); part += 500)
-                    values.Add(text.Substring(part, Math.Min(500, text.Length - part)));
-                Db.Run("UPDATE DAT SET Data = CONCAT(Data" + string.Concat(Enumerable.Range(1, values.Count - 1).Select(i => ", @p" + i)) +
-                    ") WHERE GUID = @p0", values.ToArray());
-            }
+            Db.Run("INSERT INTO DAT (GUID, Data) VALUES (@p0, @p1)", guid, Encoding.Default.GetString(dat));
             Db.Run("INSERT INTO PanelCloud (AccountGUID, PanelID, RSCToken) VALUES (@p0, 'cloud-1', @p1)", guid, Or(cloudToken));
             return guid;
         }
