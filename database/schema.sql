@@ -53,3 +53,7 @@ GO
 CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
 SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
 GO
+-- 007 ReadSecurityLevel: the operators' authority levels and the lowest level each feature needs.
+CREATE TABLE Operators (GUID uniqueidentifier, AuthorityLevel int);
+CREATE TABLE SecurityLevelSettings (SettingName nvarchar(100), MinLevel int);
+GO

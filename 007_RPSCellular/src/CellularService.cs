@@ -1,6 +1,4 @@
 using System;
-using RPSM.Cellular;
-using DataStorage;
 using BRATEZA.GlobalSettings;
 
 namespace RPSCellular

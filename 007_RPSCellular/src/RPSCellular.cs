@@ -614,9 +614,10 @@ namespace RPSCellular
 
         public bool IsActivated(string MEID)
         {
-            // Only a status of exactly "Active" returns true. The SIM path makes no
-            // EstablishCredentials call, so it uses the credential header left by an earlier call.
+            // Only a status of exactly "Active" returns true.
             bool status = false;
+
+            EstablishCredentials();
 
             if (GetRadioType(ref MEID) == RadioTech.CDMA)
             {
@@ -1155,10 +1156,9 @@ namespace RPSCellular
                 }
 
                 // Get CRC
-                RPSM.IxdalinDH crc = new RPSM.IxdalinDH();
                 // The CRC covers the IP, port and random bytes, not the text header, and is
                 // appended after them.
-                byte[] crcPacket = crc.GetCRC(packetWithRandomNumber);
+                byte[] crcPacket = BRATEZA.GlobalSettings.CUtility.GetCRC(packetWithRandomNumber);
 
                 packetWithCRC = new byte[packetWithRandomNumber.Length + crcPacket.Length];
 
@@ -1438,9 +1438,8 @@ namespace RPSCellular
 	          packetWithRandomNumber[position] = Util.CalculateChkSum( packetWithRandomNumber );
 
               // Get CRC
-              RPSM.IxdalinDH crc = new RPSM.IxdalinDH();
               // The CRC covers all 61 bytes, including the checksum, and is appended after them.
-              byte[] crcPacket = crc.GetCRC(packetWithRandomNumber);
+              byte[] crcPacket = BRATEZA.GlobalSettings.CUtility.GetCRC(packetWithRandomNumber);
 
               packetWithCRC = new byte[packetWithRandomNumber.Length + crcPacket.Length];
 

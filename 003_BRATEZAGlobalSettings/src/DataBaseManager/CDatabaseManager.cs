@@ -27,6 +27,10 @@ namespace BRATEZA.DataBaseManager
         UOMData,
         WorklistAreaMapping,
         DatNEwUp,
+        GetCellularDataByPnlGUID,
+        GetOperatorSecLvlByPnlGUID,
+        GetSecurityLevelInformation,
+        GetOperatorAuthLvl,
     }
 
     /// <summary>
@@ -41,6 +45,10 @@ namespace BRATEZA.DataBaseManager
         Panel,
         Dat,
         NAV7,
+        PROXY_SETTINGS,
+        PROXY_CREDENTIALS,
+        OPERATOR_WEBSERVICE,
+        WEBSERVICEUSER_MASTER,
     }
 
     /// <summary>
@@ -51,6 +59,15 @@ namespace BRATEZA.DataBaseManager
         None,
         GROUP_ID,
         Index,
+        SELECT_USING_OPERATOR_GUID,
+    }
+
+    /// <summary>
+    /// A panel's cellular connections, as GetCellularDataByPnlGUID returns them: the primary first.
+    /// </summary>
+    public enum CellType
+    {
+        PrimaryCell,
     }
 
     /// <summary>
@@ -179,6 +196,16 @@ namespace BRATEZA.DataBaseManager
                     oUOM.ActionMask = Convert.ToInt32(oRow["ActionMask"]);
                     oUOM.UOMZoneOffset = Convert.ToInt32(oRow["UOMZoneOffset"]);
                     return oUOM;
+                case DataType.GetCellularDataByPnlGUID:
+                    return Query("SELECT MEID, PhoneNumber, IPAddress, Port, UseVPN FROM Cellular WHERE PanelGUID = @PanelGUID", "@PanelGUID", oKey);
+                case DataType.GetOperatorSecLvlByPnlGUID:
+                    // The operator who has the panel open (holds its lock).
+                    return Query("SELECT o.AuthorityLevel, o.GUID FROM LockPanel l JOIN Operators o ON o.GUID = l.OperatorGUID WHERE l.PanelGUID = @PanelGUID",
+                        "@PanelGUID", oKey).Rows.Cast<DataRow>().FirstOrDefault();
+                case DataType.GetSecurityLevelInformation:
+                    return Query("SELECT SettingName, MinLevel FROM SecurityLevelSettings");
+                case DataType.GetOperatorAuthLvl:
+                    return Row(Query("SELECT AuthorityLevel FROM Operators WHERE GUID = @GUID", "@GUID", oKey), oKey)["AuthorityLevel"];
             }
             throw new NotSupportedException("GetRecord " + eType);
         }
@@ -210,6 +237,14 @@ namespace BRATEZA.DataBaseManager
                     return Query("SELECT Data FROM DAT WHERE GUID = @GUID", "@GUID", oValue);
                 case TableType.NAV7:
                     return Query("SELECT * FROM NAV7 WHERE PanelTypeID = @PanelTypeID", "@PanelTypeID", oValue);
+                case TableType.PROXY_SETTINGS:
+                    return Query("SELECT UseProxy, URL, Port FROM PROXY_SETTINGS");
+                case TableType.PROXY_CREDENTIALS:
+                    return Query("SELECT UseDefault, [User], Password, Domain FROM PROXY_CREDENTIALS WHERE OperatorGUID = @OperatorGUID", "@OperatorGUID", oValue);
+                case TableType.OPERATOR_WEBSERVICE:
+                    return Query("SELECT ID, URL FROM OPERATOR_WEBSERVICE");
+                case TableType.WEBSERVICEUSER_MASTER:
+                    return Query("SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID", "@OperatorGUID", oValue);
             }
             throw new NotSupportedException("GetDataTable " + eTable);
         }

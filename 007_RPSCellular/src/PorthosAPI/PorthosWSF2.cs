@@ -1,4 +1,4 @@
-namespace PorthosAPI {
+namespace RPSCellular.PorthosWSF2 {
     using System;
     using System.ComponentModel;
     using System.Diagnostics;
