@@ -53,9 +53,6 @@ GO
 CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
 SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
 GO
--- 007 ReadSecurityLevel: the operators' authority levels and the lowest level each feature needs.
-CREATE TABLE Operators (GUID uniqueidentifier, AuthorityLevel int);
-CREATE TABLE SecurityLevelSettings (SettingName nvarchar(100), MinLevel int);
 -- 005 RpsPanelInfoDriver (001 reads panels through it; it also reads Panel.Name, DAT and PanelCloud):
 -- a panel's product, DAT format and connection settings, the products' connections, the operators
 -- and the lowest security level of each function, where the cloud web services are, and the dealer.
@@ -72,4 +69,8 @@ CREATE TABLE SecurityLevelSettings (FunctionID int, MinLevel int);
 CREATE TABLE CloudWebServices (Url nvarchar(250), Port int);
 CREATE TABLE Dealer (Name nvarchar(100), PhoneNumber nvarchar(50), Logo varbinary(max));
 CREATE TABLE RPSVersion (Version nvarchar(20));
+GO
+-- 007 ReadSecurityLevel: the lowest level of the features it names (an operator's level is
+-- Operator.SecurityLevel).
+ALTER TABLE SecurityLevelSettings ADD SettingName nvarchar(100);
 GO

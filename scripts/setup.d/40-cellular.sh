@@ -38,7 +38,7 @@ sql 'INSERT INTO PROXY_SETTINGS (UseProxy, URL, Port) VALUES (@p0, @p1, @p2)' 0 
 sql 'INSERT INTO OPERATOR_WEBSERVICE (ID, URL) VALUES (@p0, @p1)' 1 "$RPS_CELLULAR_URL"
 sql 'INSERT INTO WEBSERVICEUSER_MASTER (OperatorGUID, ID, WSUserName, WSPassword, WSDealerdID) VALUES (@p0, @p1, @p2, @p3, @p4)' \
     "$RPS_CELLULAR_OPERATOR" 1 "$RPS_CELLULAR_USER" "$(crypt "$RPS_CELLULAR_PASSWORD")" "$RPS_CELLULAR_PARTNER"
-sql 'INSERT INTO Operators (GUID, AuthorityLevel) VALUES (@p0, @p1)' "$RPS_CELLULAR_OPERATOR" 3
+sql 'INSERT INTO Operator (OperatorGUID, UserName, SecurityLevel) VALUES (@p0, @p1, @p2)' "$RPS_CELLULAR_OPERATOR" cellular 3
 sql 'INSERT INTO LockPanel (PanelGUID, OperatorGUID) VALUES (@p0, @p1)' "$RPS_CELLULAR_PANEL" "$RPS_CELLULAR_OPERATOR"
 for row in 'Diagnostics: Basic|1' 'Diagnostics: Area Arming|2' 'Diagnostics: Area Disarming|2' 'Diagnostics: Door|3' 'Mask User Passcodes|4'; do
     sql 'INSERT INTO SecurityLevelSettings (SettingName, MinLevel) VALUES (@p0, @p1)' "${row%|*}" "${row#*|}"

@@ -40,14 +40,18 @@ namespace RPSCellular.Tests
         public void SecurityLevelsOfThePanelsOperator()
         {
             string panel = Guid.NewGuid().ToString(), op = Guid.NewGuid().ToString();
-            Db.Run("INSERT INTO Operators (GUID, AuthorityLevel) VALUES (@p0, @p1)", op, 5);
+            Db.Run("INSERT INTO Operator (OperatorGUID, SecurityLevel) VALUES (@p0, @p1)", op, 5);
             Db.Run("INSERT INTO LockPanel (PanelGUID, OperatorGUID) VALUES (@p0, @p1)", panel, op);
+            string[] features = { ReadSecurityLevel.DiagBasic, ReadSecurityLevel.DiagAreaArming, ReadSecurityLevel.DiagAreaDisarming, ReadSecurityLevel.DiagDoor, ReadSecurityLevel.MaskUserPasscode };
+            for (int i = 0; i < features.Length; i++)
+            {
+                Db.Run("INSERT INTO SecurityLevelSettings (SettingName, MinLevel) VALUES (@p0, @p1)", features[i], i + 1);
+            }
             ReadSecurityLevel security = new ReadSecurityLevel();
             security.ReadLoggedUserSecurityLevel(panel);
             Assert.Equal(op, security.OperatorGUID);
             Assert.Equal(5, security.UserAuthorityLevel);
-            // The features' minimum levels seeded by scripts/setup.d/40-cellular.sh.
-            Assert.Equal(new[] { 1, 2, 2, 3, 4 }, new[] { security.DiagnosticsBasic, security.DiagnosticsAreaArming, security.DiagnosticsAreaDisarming, security.DiagnosticsDoor, security.MaskLevel });
+            Assert.Equal(new[] { 1, 2, 3, 4, 5 }, new[] { security.DiagnosticsBasic, security.DiagnosticsAreaArming, security.DiagnosticsAreaDisarming, security.DiagnosticsDoor, security.MaskLevel });
             Assert.Equal(5, security.GETLoggedUserAuthorityLevel(op));
             Assert.Equal(-1, security.GETLoggedUserAuthorityLevel(Guid.NewGuid().ToString()));
             ReadSecurityLevel other = new ReadSecurityLevel();

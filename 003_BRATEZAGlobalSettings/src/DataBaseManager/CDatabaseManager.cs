@@ -200,12 +200,12 @@ namespace BRATEZA.DataBaseManager
                     return Query("SELECT MEID, PhoneNumber, IPAddress, Port, UseVPN FROM Cellular WHERE PanelGUID = @PanelGUID", "@PanelGUID", oKey);
                 case DataType.GetOperatorSecLvlByPnlGUID:
                     // The operator who has the panel open (holds its lock).
-                    return Query("SELECT o.AuthorityLevel, o.GUID FROM LockPanel l JOIN Operators o ON o.GUID = l.OperatorGUID WHERE l.PanelGUID = @PanelGUID",
+                    return Query("SELECT o.SecurityLevel AS AuthorityLevel, o.OperatorGUID AS GUID FROM LockPanel l JOIN Operator o ON o.OperatorGUID = l.OperatorGUID WHERE l.PanelGUID = @PanelGUID",
                         "@PanelGUID", oKey).Rows.Cast<DataRow>().FirstOrDefault();
                 case DataType.GetSecurityLevelInformation:
                     return Query("SELECT SettingName, MinLevel FROM SecurityLevelSettings");
                 case DataType.GetOperatorAuthLvl:
-                    return Row(Query("SELECT AuthorityLevel FROM Operators WHERE GUID = @GUID", "@GUID", oKey), oKey)["AuthorityLevel"];
+                    return Row(Query("SELECT SecurityLevel FROM Operator WHERE OperatorGUID = @GUID", "@GUID", oKey), oKey)["SecurityLevel"];
             }
             throw new NotSupportedException("GetRecord " + eType);
         }
