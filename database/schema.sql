@@ -70,3 +70,7 @@ CREATE TABLE CloudWebServices (Url nvarchar(250), Port int);
 CREATE TABLE Dealer (Name nvarchar(100), PhoneNumber nvarchar(50), Logo varbinary(max));
 CREATE TABLE RPSVersion (Version nvarchar(20));
 GO
+-- 007 ReadSecurityLevel: the lowest level of the features it names (an operator's level is
+-- Operator.SecurityLevel).
+ALTER TABLE SecurityLevelSettings ADD SettingName nvarchar(100);
+GO
