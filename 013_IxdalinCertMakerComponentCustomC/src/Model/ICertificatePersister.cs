@@ -1,7 +1,6 @@
 namespace Ixdalin.CertMakerComponent.CustomControl.Model
 {
     using System.Windows;
-    using CertMakerComponent.Api.Model.PfxCreation;
 
     public interface ICertificatePersister
     {

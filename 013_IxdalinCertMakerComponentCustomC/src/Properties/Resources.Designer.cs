@@ -139,7 +139,7 @@ namespace Ixdalin.CertMakerComponent.CustomControl.Properties
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to rease IP address of wireless gatemodule.
+        ///   Looks up a localized string similar to Please enter IP address of wireless gateway module.
         /// </summary>
         internal static string WylessIpMissing {
             get {

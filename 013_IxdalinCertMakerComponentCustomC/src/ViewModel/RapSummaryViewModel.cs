@@ -52,7 +52,7 @@ namespace Ixdalin.CertMakerComponent.CustomControl.ViewModel
             // location.
             var process = new ProcessStartInfo { FileName = "explorer.exe" };
 
-            string folder = Ixdalin.CertMakerComponent.CustomControl.Settings.Default.CertificateFolder;
+            string folder = Properties.Settings.Default.CertificateFolder;
             if (!String.IsNullOrEmpty(folder))
             {
                 process.Arguments = folder;
