@@ -19,6 +19,7 @@ namespace ramvmain
         // One line a command: its name, its arguments, and the part's entry that runs it.
         private static readonly List<Command> Commands = new List<Command>
         {
+            new Command { Name = "certificate", Usage = CertMaker.Usage, Run = CertMaker.Run },
             new Command { Name = "cloud", Usage = Cloud.Usage, Run = Cloud.Run },
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
