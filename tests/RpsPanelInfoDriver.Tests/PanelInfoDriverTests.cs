@@ -50,7 +50,7 @@ namespace RpsPanelInfoDriver.Tests
             }
             finally
             {
-                Db.Run("DELETE FROM SecurityLevelSettings");
+                Db.Run("DELETE FROM SecurityLevelSettings WHERE FunctionID = 40");
             }
         }
 
