@@ -23,6 +23,8 @@ namespace ramvmain
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },
+            new Command { Name = "timezone", Usage = "[<offset minutes> <sign 1|0>]", Run = CustomUI.TimeZone },
+            new Command { Name = "pointtype", Usage = "<type hex> <response hex> <style 0|1>", Run = CustomUI.PointType },
         };
 
         [STAThread]

@@ -1,5 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
+using SimpleDelegateCommand = Net_CustomUI.UserAuthorityWPF.SimpleDelegateCommand;
 
 namespace Net_CustomUI
 {
@@ -18,7 +19,7 @@ namespace Net_CustomUI
         /// <summary>
         /// MinValue, MaxValue and DefaultVal are totals in the same unit as first × 60 + second.
         /// </summary>
-        eTimeControlType eTime = eTimeControlType.HOURMINS;
+        eTimeControlType eTime = eTimeControlType.HHMM;
         int MinValue;
         int MaxValue;
         int DefaultVal;
@@ -120,7 +121,7 @@ namespace Net_CustomUI
             MaxValue_MM = EndValue / 60;
             this.DefaultVal = DefaultValue;
 
-            if (ctrlType == eTimeControlType.HOURMINS)
+            if (ctrlType == eTimeControlType.HHMM)
             {
                 tmrFirst.MinValue = 0;
                 tmrFirst.MaxValue = 23;

@@ -1,4 +1,5 @@
 using System.Windows.Controls;
+using SimpleDelegateCommand = Net_CustomUI.UserAuthorityWPF.SimpleDelegateCommand;
 using System.Windows;
 using System.Windows.Input;
 using System.ComponentModel;

@@ -82,7 +82,7 @@ namespace Net_CustomUI
         public void IntializeValues()
         {
             // load the images from file
-            string strImagePath = CGlobalSettings.GetFolderValue(FolderType.Resources_Folder) + "\\BRATEZA\\Resources\\";
+            string strImagePath = CGlobalSettings.GetFolderValue(FolderType.Resources) + "\\BRATEZA\\Resources\\";
 
             // Image.FromFile keeps each file open until the image is disposed.
             img24Hours_SingleEOL = Image.FromFile(strImagePath + @"\24hr_SingleEOL.png");
