@@ -16,7 +16,7 @@ namespace Rps.PanelInfoDriver.RpsModel
     public class RpsRepository : IRpsRepository
     {
         private const string SummarySelect =
-            "SELECT p.GUID, p.ProductID, p.AccountName, pr.SupportsWyless, pr.SupportsCloud, p.is_remote_user_supported " +
+            "SELECT p.GUID, p.ProductID, p.Name, pr.SupportsWyless, pr.SupportsCloud, p.is_remote_user_supported " +
             "FROM Panel p INNER JOIN Product pr ON pr.ProductID = p.ProductID WHERE p.ProductID IN ({0})";
 
         private readonly string _connectionString;
@@ -84,7 +84,7 @@ namespace Rps.PanelInfoDriver.RpsModel
                 c => c.Parameters.AddWithValue("@guid", panelId.ToString()),
                 r => new PanelInfo
                 {
-                    Id = r.GetString(0),
+                    Id = r[0].ToString(),
                     ProductId = r.GetInt32(1),
                     PifStructureVersion = Convert.ToByte(r[2]),
                     // The DAT image is kept as text in the system's ANSI code page (see 012 DatFileOperations).
@@ -136,7 +136,7 @@ namespace Rps.PanelInfoDriver.RpsModel
         {
             return new RpsPanelSummary
             {
-                PanelId = r.GetString(0),
+                PanelId = r[0].ToString(),
                 ProductId = r.GetInt32(1),
                 PanelName = r[2] as string,
                 SupportsWyless = r.GetBoolean(3),
