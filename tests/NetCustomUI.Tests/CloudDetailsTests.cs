@@ -8,7 +8,9 @@ using Xunit;
 namespace NetCustomUI.Tests
 {
     // An operator's cloud (web service ID 2) and proxy settings, and a panel's product id, from the
-    // SQL Server stand-in that scripts/setup.d/05-sqlserver.sh starts with database/schema.sql.
+    // SQL Server stand-in that scripts/setup.d/05-sqlserver.sh starts with database/schema.sql. The
+    // proxy row is the run's (scripts/setup.d/40-cellular.sh: no proxy, URL '', port 0, so the
+    // caller's port stays); the cloud service row (ID 2) and the operators are the tests' own.
     public class CloudDetailsTests
     {
         private static readonly string Operator = Guid.NewGuid().ToString();
@@ -30,7 +32,6 @@ namespace NetCustomUI.Tests
         static CloudDetailsTests()
         {
             var crypt = new CCrypt();
-            Sql("DELETE FROM PROXY_SETTINGS; INSERT INTO PROXY_SETTINGS (UseProxy, URL, Port) VALUES (1, @p0, @p1)", "http://127.0.0.1", "3128");
             Sql("DELETE FROM OPERATOR_WEBSERVICE WHERE ID = 2; INSERT INTO OPERATOR_WEBSERVICE (ID, URL) VALUES (2, @p0)", "http://cloud");
             Sql("INSERT INTO PROXY_CREDENTIALS (OperatorGUID, UseDefault, [User], Password, Domain) VALUES (@p0, 0, @p1, @p2, @p3)",
                 Operator, "proxyuser", crypt.EncryptString("proxy-secret"), "LAB");
@@ -50,14 +51,14 @@ namespace NetCustomUI.Tests
         [Fact]
         public void OperatorGetsTheCloudServiceAndProxySettingsWithPlainPasswords()
         {
-            Assert.Equal(new[] { "dealer1", "cloud-secret", "http://cloud", "http://127.0.0.1", "3128", "True", "proxyuser", "proxy-secret", "False", "LAB" },
+            Assert.Equal(new[] { "dealer1", "cloud-secret", "http://cloud", "", "-", "False", "proxyuser", "proxy-secret", "False", "LAB" },
                 Details(Operator));
         }
 
         [Fact]
         public void UnknownOperatorGetsOnlyTheSharedSettings()
         {
-            Assert.Equal(new[] { "-", "-", "http://cloud", "http://127.0.0.1", "3128", "True", "-", "-", "True", "-" },
+            Assert.Equal(new[] { "-", "-", "http://cloud", "", "-", "False", "-", "-", "True", "-" },
                 Details(Guid.NewGuid().ToString()));
         }
 
