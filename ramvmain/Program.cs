@@ -27,6 +27,7 @@ namespace ramvmain
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },
             new Command { Name = "timezone", Usage = "[<offset minutes> <sign 1|0>]", Run = CustomUI.TimeZone },
             new Command { Name = "pointtype", Usage = "<type hex> <response hex> <style 0|1>", Run = CustomUI.PointType },
+            new Command { Name = "report", Usage = Report.Usage, Run = Report.Run },
         };
 
         [STAThread]
