@@ -76,14 +76,16 @@ ALTER TABLE SecurityLevelSettings ADD SettingName nvarchar(100);
 -- 002 clsAccountInfo: the account details of a panel and its panel type (the PIF type that reads
 -- its DAT, the PEG definition file of its property pages). Panel type 25 and one panel of it, with
 -- its DAT (one line a parameter, read by the PIF stand-in of stubs/PEGDLL).
-ALTER TABLE Panel ADD Name nvarchar(100);
 ALTER TABLE Panel ADD AccountNumber nvarchar(50);
 ALTER TABLE Panel ADD Address nvarchar(250);
 ALTER TABLE Panel ADD Contact nvarchar(100);
 ALTER TABLE Panel ADD VoicePhone nvarchar(50);
 ALTER TABLE Panel ADD DataPhone nvarchar(50);
-CREATE TABLE Panels (PanelTypeID int, PanelTypeName nvarchar(100), Family int, PIFDefinition nvarchar(100), PEGDefinition nvarchar(100));
-INSERT INTO Panels VALUES (25, '6412 Control Panel', 1, 'NET_PEGDLL.PIFDefinition', '6412.peg');
+ALTER TABLE Panels ADD PanelTypeName nvarchar(100);
+ALTER TABLE Panels ADD Family int;
+ALTER TABLE Panels ADD PIFDefinition nvarchar(100);
+ALTER TABLE Panels ADD PEGDefinition nvarchar(100);
+INSERT INTO Panels (PanelTypeID, PanelTypeName, Family, PIFDefinition, PEGDefinition) VALUES (25, '6412 Control Panel', 1, 'NET_PEGDLL.PIFDefinition', '6412.peg');
 INSERT INTO Panel (GUID, paneltype, Name, AccountNumber, Address, Contact, VoicePhone, DataPhone)
 VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 25, 'Harbor Street Bakery', '004211', '12 Harbor Street, Portland', 'Maria Lopez', '555-0142', '555-0143');
 INSERT INTO DAT VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 'ACCT_NUMBER=004211
