@@ -19,10 +19,14 @@ namespace ramvmain
         // One line a command: its name, its arguments, and the part's entry that runs it.
         private static readonly List<Command> Commands = new List<Command>
         {
+            new Command { Name = "cellular", Usage = Cellular.Usage, Run = Cellular.Run },
+            new Command { Name = "certificate", Usage = CertMaker.Usage, Run = CertMaker.Run },
             new Command { Name = "cloud", Usage = Cloud.Usage, Run = Cloud.Run },
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },
+            new Command { Name = "timezone", Usage = "[<offset minutes> <sign 1|0>]", Run = CustomUI.TimeZone },
+            new Command { Name = "pointtype", Usage = "<type hex> <response hex> <style 0|1>", Run = CustomUI.PointType },
             new Command { Name = "report", Usage = Report.Usage, Run = Report.Run },
         };
 
