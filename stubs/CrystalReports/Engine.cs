@@ -215,11 +215,9 @@ namespace CrystalDecisions.CrystalReports.Engine
 
         public ReportDocument OpenSubreport(string subreportName)
         {
-            if (ReportDefinition != null && subreports.TryGetValue(subreportName, out ReportDocument subreport))
-            {
-                return subreport;
-            }
-            throw new ArgumentException("Invalid subreport name: " + subreportName);
+            _ = ReportDefinition; // the layout, with its subreports, is read on first use
+            return subreports.TryGetValue(subreportName, out ReportDocument subreport) ? subreport
+                : throw new ArgumentException("Invalid subreport name: " + subreportName);
         }
 
         public void SetDataSource(DataTable dataTable)
