@@ -20,6 +20,7 @@ namespace ramvmain
         private static readonly List<Command> Commands = new List<Command>
         {
             new Command { Name = "cloud", Usage = Cloud.Usage, Run = Cloud.Run },
+            new Command { Name = "firmware", Usage = Firmware.Usage, Run = Firmware.Run },
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
-using FirmwareManagerTypeLib.FirmwareManagerTypeLib;
+using FirmwareManagerTypeLib;
 using BRATEZA.GlobalSettings;
 using BRATEZA.GUIControlLibs;
 

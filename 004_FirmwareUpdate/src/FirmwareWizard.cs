@@ -211,6 +211,21 @@ namespace FirmwareUpdate
             } 
         }
 
+        /// <summary>
+        /// Mono's X11 driver has no power status (NotImplementedException); there it is Unknown.
+        /// </summary>
+        private static PowerLineStatus PCPowerLineStatus()
+        {
+            try
+            {
+                return SystemInformation.PowerStatus.PowerLineStatus;
+            }
+            catch (NotImplementedException)
+            {
+                return PowerLineStatus.Unknown;
+            }
+        }
+
         private void btnNext_Click(object sender, EventArgs e)
         {
             switch (m_iCurrStage)
@@ -222,7 +237,7 @@ namespace FirmwareUpdate
                         btnNext.Enabled = true;
                         // Only Offline counts as running on battery. Online and Unknown go
                         // straight to the scan.
-                        if (SystemInformation.PowerStatus.PowerLineStatus == System.Windows.Forms.PowerLineStatus.Offline)
+                        if (PCPowerLineStatus() == System.Windows.Forms.PowerLineStatus.Offline)
                         {
                             SetMsgBoardControl();
                             m_oMsgBoardComponent.lblMessage.Text = m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_07", "Warning");

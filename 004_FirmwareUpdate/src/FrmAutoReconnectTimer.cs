@@ -1,3 +1,4 @@
+extern alias ConvertLib;
 using System;
 using System.Data;
 using System.Drawing;
@@ -6,7 +7,7 @@ using BRATEZA;
 using BRATEZA.DataBaseManager;
 using BRATEZA.GlobalSettings;
 using FirmwareManagerTypeLib;
-using Convert;
+using ConvertLib::Convert;
 using BRATEZA.DatFileIntegration;
 
 
@@ -27,7 +28,7 @@ namespace FirmwareUpdate
         private CResourceManger m_oResourceManger;
         HelpProvider m_oHelp = new HelpProvider();
         public int PanelType;
-        public FirmwareManagerTypeLib.FirmwareManagerTypeLib.ICommUtility m_objCommUtil;
+        public FirmwareManagerTypeLib.ICommUtility m_objCommUtil;
         System.ComponentModel.BackgroundWorker bwAutoPanelUpgrade;
         public bool AutoPanelUpgrade = false;
 
@@ -112,8 +113,8 @@ namespace FirmwareUpdate
                 // Works on a temp copy under a fixed name. The finally block deletes it on every
                 // path.
                 sdatFilePath = objDatFileOperations.CreateTempDat(CFirmwareUpdate.PanelGUID, "temp_upgrade.dat");
-                // The converter is a COM class created from its CLSID.
-                clsConvertMain objClsConvertMain = (clsConvertMain)Activator.CreateInstance(Type.GetTypeFromCLSID(new Guid("0638B9B4-F416-4404-85CA-2B53A00B18B2")));
+                // The converter is a COM class, created by its ProgId.
+                clsConvertMain objClsConvertMain = (clsConvertMain)Microsoft.VisualBasic.Interaction.CreateObject("Convert.clsConvertMain");
                 string sPreFabDatPath = CGlobalSettings.GetFolderValue(FolderType.PANELPREFAB);
                 // Nothing is written back unless Convert returns true.
                 bRet = objClsConvertMain.Convert(sPanelInfoDatFilePath, sdatFilePath, (short)PanelType, (short)PanelTypeID, sPreFabDatPath);
