@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using System.Globalization;
 using System.Linq;
 using System.Reflection;
-using System.Threading;
 using System.Windows.Forms;
 using BRATEZA.GlobalSettings;
 
@@ -33,7 +32,7 @@ namespace FirmwareManagerTypeLib
         public readonly List<string> Log = new List<string>();
 
         private IFirmwareUpdate m_oWizard;
-        private SynchronizationContext m_oContext;
+        private Control m_oInvoker;
         private byte[] m_abSent = new byte[0];
         private readonly List<byte> m_abReceived = new List<byte>();
         private string m_sModuleFile;
@@ -64,13 +63,15 @@ namespace FirmwareManagerTypeLib
         {
             bool[] aFlags = new bool[4];
             aResult.CopyTo(aFlags, 0);
-            m_oContext.Post(_ => m_oWizard.UpdateStatus(eStatus, sMessage, ref aFlags, ref iValue), null);
+            m_oInvoker.BeginInvoke((MethodInvoker)(() => m_oWizard.UpdateStatus(eStatus, sMessage, ref aFlags, ref iValue)));
         }
 
         public void setWizardObject(IFirmwareUpdate wizard)
         {
             m_oWizard = wizard;
-            m_oContext = new WindowsFormsSynchronizationContext();
+            // Replies go to the wizard's thread through a control made on it.
+            m_oInvoker = new Control();
+            m_oInvoker.CreateControl();
         }
 
         public object getPanelType() => PanelType;

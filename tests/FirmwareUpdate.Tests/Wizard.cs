@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Concurrent;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
@@ -9,6 +10,10 @@ using BRATEZA.Encryption;
 using BRATEZA.GlobalSettings;
 using FirmwareManagerTypeLib;
 using FirmwareUpdate;
+using Xunit;
+
+// Windows Forms under Mono serves one UI thread at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace FirmwareUpdate.Tests
 {
@@ -20,8 +25,8 @@ namespace FirmwareUpdate.Tests
 
         static Data()
         {
-            Sql("INSERT INTO PanelGroup VALUES (24, 'B3512', 'PNL', NULL)");
-            Sql("INSERT INTO PanelGroup VALUES (@g, 'B426', 'MOD', 24)", "@g", ModuleGroup);
+            Sql("INSERT INTO PanelGroup SELECT 24, 'B3512', 'PNL', NULL WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = 24)");
+            Sql("INSERT INTO PanelGroup SELECT @g, 'B426', 'MOD', 24 WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = @g)", "@g", ModuleGroup);
         }
 
         public static DataTable Sql(string sql, params object[] args)
@@ -58,11 +63,28 @@ namespace FirmwareUpdate.Tests
         public CommUtility Panel;
         public FirmwareWizard Form;
 
+        // One UI thread for every test: Mono's WindowsFormsSynchronizationContext (BackgroundWorker's
+        // completion) posts to the thread that first made one.
+        private static readonly BlockingCollection<Action> Work = new BlockingCollection<Action>();
+
+        static Wizard()
+        {
+            var thread = new Thread(() =>
+            {
+                foreach (Action action in Work.GetConsumingEnumerable())
+                    action();
+            });
+            thread.SetApartmentState(ApartmentState.STA);
+            thread.IsBackground = true;
+            thread.Start();
+        }
+
         public static void Run(string panelGuid, string[] panelState, Action<Wizard> test)
         {
             Exception failure = null;
             Wizard wizard = null;
-            var thread = new Thread(() =>
+            var done = new ManualResetEventSlim();
+            Work.Add(() =>
             {
                 try
                 {
@@ -77,21 +99,19 @@ namespace FirmwareUpdate.Tests
                 }
                 catch (Exception e)
                 {
-                    failure = e;
-                    if (wizard?.Form != null)
-                        failure = new Exception($"stage {wizard.Stage}, page {wizard.Page.GetType().Name} {(wizard.Page as MsgBoard)?.lblDetails.Text}, panel link: {string.Join(" | ", wizard.Panel.Log)}", e);
+                    failure = new Exception($"stage {wizard?.Stage}, panel link: {string.Join(" | ", wizard?.Panel.Log)}", e);
                 }
                 finally
                 {
                     foreach (Form form in Application.OpenForms.Cast<Form>().ToList())
                         form.Dispose();
+                    done.Set();
                 }
             });
-            thread.SetApartmentState(ApartmentState.STA);
-            thread.Start();
-            thread.Join();
+            if (!done.Wait(TimeSpan.FromSeconds(90)))
+                failure = new TimeoutException($"stuck at stage {wizard?.Stage}, panel link: {string.Join(" | ", wizard?.Panel.Log)}");
             if (failure != null)
-                throw new Exception("wizard: " + failure.Message, failure);
+                throw failure;
         }
 
         public static T Field<T>(object owner, string name) =>
@@ -157,7 +177,8 @@ namespace FirmwareUpdate.Tests
             var timer = new System.Windows.Forms.Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
-                Button button = Application.OpenForms.Cast<Form>().SelectMany(f => f.Controls.OfType<Button>()).FirstOrDefault(b => b.DialogResult == result);
+                // The buttons of Mono's message box carry their text only.
+                Button button = Application.OpenForms.Cast<Form>().SelectMany(f => f.Controls.OfType<Button>()).FirstOrDefault(b => b.Text.Replace("&", "") == result.ToString());
                 if (button != null)
                 {
                     timer.Dispose();
