@@ -16,7 +16,7 @@ for type in B5512_V2 B4512_V2 B3512_V2; do
     python3 -c "print(('$type PIF data ' * 300)[:4096], end='')" >"$RUN/install/Database/$type.dat"
 done
 # A firmware record: its header tags, then after <ComponentEnd,APPL> and a '*' the 1000-character image.
-firmware() { # <SubType> <version>
+firmware_record() { # <SubType> <version>
     crypt "<SubType,$1><HWMin,1><HWMax,9><ImageOffsetFirst,0><ImageLength,1000><ComponentEnd,APPL>*$(python3 -c "print(('$1 firmware $2 ' * 60)[:1000], end='')")"
 }
 {
@@ -24,9 +24,9 @@ firmware() { # <SubType> <version>
     cat <<SQL
 INSERT INTO PanelGroup VALUES (21, 'B5512/B4512', 'PNL', NULL);
 INSERT INTO PanelGroup VALUES (41, 'B426', 'MOD', 21);
-INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e01', 'B5512_02_03_010.kfw', '2.03.010', 'B5512/B4512', 21, '$(firmware US1B 2.03.010)');
-INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e02', 'B5512_03_02_000.kfw', '3.02.000', 'B5512/B4512', 21, '$(firmware US1B 3.02.000)');
-INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e03', 'B426_01_02_000.kfw', '1.02.000', 'B426', 41, '$(firmware B426 1.02.000)');
+INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e01', 'B5512_02_03_010.kfw', '2.03.010', 'B5512/B4512', 21, '$(firmware_record US1B 2.03.010)');
+INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e02', 'B5512_03_02_000.kfw', '3.02.000', 'B5512/B4512', 21, '$(firmware_record US1B 3.02.000)');
+INSERT INTO Firmware VALUES ('5b0e7a2c-1d3f-4e6a-8b9c-0a1b2c3d4e03', 'B426_01_02_000.kfw', '1.02.000', 'B426', 41, '$(firmware_record B426 1.02.000)');
 INSERT INTO Panels VALUES (74, 'B5512.dat', 1, 1);
 INSERT INTO Panels VALUES (75, 'B4512.dat', 1, 1);
 INSERT INTO Panels VALUES (76, 'B3512.dat', 1, 1);

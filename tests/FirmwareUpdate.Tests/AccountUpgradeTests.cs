@@ -34,7 +34,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "3.02.000", "US1B");
             Wizard.Run(panel, new[] { "PanelType=76" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 Wizard.Answer(DialogResult.Yes);
                 w.Next(() => w.Page is AutomaticReconnect, "auto reconnect choice");
@@ -68,7 +67,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "3.03.000", "US1B");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 Wizard.Answer(DialogResult.No);
                 w.Next(() => w.Logged("operation cancelled"), "cancel");

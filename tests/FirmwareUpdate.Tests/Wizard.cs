@@ -155,8 +155,10 @@ namespace FirmwareUpdate.Tests
             Until(() => Stage == 11, "file selection");
         }
 
+        // Goes to the file list and picks the file.
         public void Choose(string firmwareGuid)
         {
+            ToFileSelection();
             var grid = ((FileSelectionBox)Page).dgFirmwareFiles;
             var view = (DataView)grid.DataSource;
             grid.BindingContext[grid.DataSource, grid.DataMember].Position =

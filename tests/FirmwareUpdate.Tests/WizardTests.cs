@@ -16,7 +16,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "2.03.010", "US1B");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Page is AutomaticReconnect, "auto reconnect choice");
                 Assert.True(((AutomaticReconnect)w.Page).cbAcknowledge.Checked);
@@ -70,7 +69,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "2.03.011", "US1B");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "Revision=2.3.11" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Stage == 1000, "error page");
                 Assert.Contains("same as in the control panel", w.Details);
@@ -83,7 +81,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "2.02.000", "US1B");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "Revision=2.5" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Stage == 12, "older version warning");
                 Assert.Contains("older firmware version 2.02.000", w.Details);
@@ -103,7 +100,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(24, "2.04.000", "US1B");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "CorruptByte=300" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Page is AutomaticReconnect, "auto reconnect choice");
                 w.Next(() => w.Page is Disclaimer, "disclaimer");
@@ -139,7 +135,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(Data.ModuleGroup, "1.02.000", "B426");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "Module=B426:1.0" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Page is Disclaimer, "disclaimer");
                 w.Transfer();
@@ -157,7 +152,6 @@ namespace FirmwareUpdate.Tests
             string file = Data.Firmware(Data.ModuleGroup, "1.03.000", "B426");
             Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "ModuleResult=fail" }, w =>
             {
-                w.ToFileSelection();
                 w.Choose(file);
                 w.Next(() => w.Stage == 23, "module not configured");
                 Assert.Contains("module is missing", w.Details);
