@@ -53,3 +53,51 @@ GO
 CREATE PROCEDURE NET_GetOperatorWSCredentials @OperatorGUID nvarchar(250) AS
 SELECT ID, WSUserName, WSPassword, WSDealerdID FROM WEBSERVICEUSER_MASTER WHERE OperatorGUID = @OperatorGUID
 GO
+-- 005 RpsPanelInfoDriver (001 reads panels through it; it also reads Panel.Name, DAT and PanelCloud):
+-- a panel's product, DAT format and connection settings, the products' connections, the operators
+-- and the lowest security level of each function, where the cloud web services are, and the dealer.
+ALTER TABLE Panel ADD ProductID int;
+ALTER TABLE Panel ADD PifStructureVersion tinyint;
+ALTER TABLE Panel ADD IPAddress nvarchar(50);
+ALTER TABLE Panel ADD Port int;
+ALTER TABLE Panel ADD DataLockCode nvarchar(10);
+ALTER TABLE Panel ADD ProxyIPAddress nvarchar(50);
+ALTER TABLE Panel ADD ProxyPort int;
+CREATE TABLE Product (ProductID int, SupportsWyless bit, SupportsCloud bit);
+CREATE TABLE Operator (OperatorGUID uniqueidentifier, UserName nvarchar(50), Password nvarchar(250), SecurityLevel int);
+CREATE TABLE SecurityLevelSettings (FunctionID int, MinLevel int);
+CREATE TABLE CloudWebServices (Url nvarchar(250), Port int);
+CREATE TABLE Dealer (Name nvarchar(100), PhoneNumber nvarchar(50), Logo varbinary(max));
+CREATE TABLE RPSVersion (Version nvarchar(20));
+GO
+-- 007 ReadSecurityLevel: the lowest level of the features it names (an operator's level is
+-- Operator.SecurityLevel).
+ALTER TABLE SecurityLevelSettings ADD SettingName nvarchar(100);
+-- 002 clsAccountInfo: the account details of a panel and its panel type (the PIF type that reads
+-- its DAT, the PEG definition file of its property pages). Panel type 25 and one panel of it, with
+-- its DAT (one line a parameter, read by the PIF stand-in of stubs/PEGDLL).
+ALTER TABLE Panel ADD AccountNumber nvarchar(50);
+ALTER TABLE Panel ADD Address nvarchar(250);
+ALTER TABLE Panel ADD Contact nvarchar(100);
+ALTER TABLE Panel ADD VoicePhone nvarchar(50);
+ALTER TABLE Panel ADD DataPhone nvarchar(50);
+ALTER TABLE Panels ADD PanelTypeName nvarchar(100);
+ALTER TABLE Panels ADD Family int;
+ALTER TABLE Panels ADD PIFDefinition nvarchar(100);
+ALTER TABLE Panels ADD PEGDefinition nvarchar(100);
+INSERT INTO Panels (PanelTypeID, PanelTypeName, Family, PIFDefinition, PEGDefinition) VALUES (25, '6412 Control Panel', 1, 'NET_PEGDLL.PIFDefinition', '6412.peg');
+INSERT INTO Panel (GUID, paneltype, Name, AccountNumber, Address, Contact, VoicePhone, DataPhone)
+VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 25, 'Harbor Street Bakery', '004211', '12 Harbor Street, Portland', 'Maria Lopez', '555-0142', '555-0143');
+INSERT INTO DAT VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 'ACCT_NUMBER=004211
+INSTALLER=North Alarm Service
+INSTALL_DATE=2021-03-15
+SITE_PHONE=555-0142
+DEALER=D-117
+PT_TEXT=Front Door|Back Door|Living Room|Kitchen|Garage|Basement|Bedroom|Smoke Hall
+PT_TYPE=2|0|1|1|2|1|1|3
+PT_AREA=1|1|1|1|2|2|1|1
+PT_ENTRY=30|0|0|0|45|0|0|0
+USER_NAME=Master|Anna|Ben|Service
+USER_CODE=1234|5678|2468|9999
+USER_LEVEL=0|1|1|2');
+GO
