@@ -14,7 +14,8 @@ namespace FirmwareUpdate.Tests
         private static string Account(string name, string dat)
         {
             string panel = Guid.NewGuid().ToString();
-            Data.Sql("INSERT INTO Panel VALUES (@g, 76, 0, 0, '2.01.000', @name, 0, '00000007.dat', '', '5678,,00000000,DB42,141E')", "@g", panel, "@name", name);
+            Data.Sql("INSERT INTO Panel (GUID, paneltype, ConnectionType, ROMRevision, Name, PanelSource, PifDataFile, Template, AccountID) VALUES (@g, 76, 0, '2.01.000', @name, 0, '00000007.dat', '', '5678,,00000000,DB42,141E')",
+                "@g", panel, "@name", name);
             Data.Sql("INSERT INTO DAT VALUES (@g, @d)", "@g", panel, "@d", dat);
             Data.Sql("INSERT INTO Areas VALUES (@g, 1, '5678')", "@g", panel);
             Data.Sql("INSERT INTO PanelNotes VALUES (@g, 2, 'Panel Note', 'Hall panel')", "@g", panel);
