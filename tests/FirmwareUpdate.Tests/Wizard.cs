@@ -8,6 +8,7 @@ using System.Threading;
 using System.Windows.Forms;
 using BRATEZA.Encryption;
 using BRATEZA.GlobalSettings;
+using BRATEZA.Tests;
 using FirmwareManagerTypeLib;
 using FirmwareUpdate;
 using Xunit;
@@ -25,17 +26,18 @@ namespace FirmwareUpdate.Tests
 
         static Data()
         {
-            Sql("INSERT INTO PanelGroup SELECT 24, 'B3512', 'PNL', NULL WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = 24)");
-            Sql("INSERT INTO PanelGroup SELECT @g, 'B426', 'MOD', 24 WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = @g)", "@g", ModuleGroup);
+            Db.Run("INSERT INTO PanelGroup SELECT 24, 'B3512', 'PNL', NULL WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = 24)");
+            Db.Run("INSERT INTO PanelGroup SELECT @p0, 'B426', 'MOD', 24 WHERE NOT EXISTS (SELECT 1 FROM PanelGroup WHERE GroupId = @p0)", ModuleGroup);
         }
 
-        public static DataTable Sql(string sql, params object[] args)
+        // Rows go in through Db.Run; this reads them back.
+        public static DataTable Query(string sql, params object[] values)
         {
             using (var connection = new SqlConnection(CGlobalSettings.GetServerDBConnectString()))
             using (var command = new SqlCommand(sql, connection))
             {
-                for (int i = 0; i < args.Length; i += 2)
-                    command.Parameters.AddWithValue((string)args[i], args[i + 1]);
+                for (int i = 0; i < values.Length; i++)
+                    command.Parameters.AddWithValue("@p" + i, values[i]);
                 connection.Open();
                 var table = new DataTable();
                 using (var reader = command.ExecuteReader())
@@ -50,8 +52,8 @@ namespace FirmwareUpdate.Tests
             string guid = Guid.NewGuid().ToString();
             string image = new string(Enumerable.Range(0, 1004).Select(i => (char)(33 + i % 90)).ToArray());
             string record = $"<SubType,{subType}><HWMin,1><HWMax,9><ImageOffsetFirst,4><ImageLength,1000><ComponentEnd,APPL>header*{image}";
-            Sql("INSERT INTO Firmware VALUES (@guid, @file, @version, @subType, @group, @data)", "@guid", guid, "@file", subType + "_" + version + ".kfw",
-                "@version", version, "@subType", subType, "@group", group, "@data", new CCrypt().EncryptString(record));
+            Db.Run("INSERT INTO Firmware (GUID, FileName, Version, Description, GroupId, data) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                guid, subType + "_" + version + ".kfw", version, subType, group, new CCrypt().EncryptString(record));
             return guid;
         }
     }
