@@ -22,6 +22,7 @@ namespace ramvmain
             new Command { Name = "cellular", Usage = Cellular.Usage, Run = Cellular.Run },
             new Command { Name = "certificate", Usage = CertMaker.Usage, Run = CertMaker.Run },
             new Command { Name = "cloud", Usage = Cloud.Usage, Run = Cloud.Run },
+            new Command { Name = "firmware", Usage = Firmware.Usage, Run = Firmware.Run },
             new Command { Name = "connect", Usage = "<udp|tcp|tls|cbs> <host> <port> <hex bytes>", Run = PanelLink.Connect },
             new Command { Name = "ping", Usage = "<panel host or IP>", Run = PanelLink.Ping },
             new Command { Name = "usbport", Usage = "", Run = PanelLink.UsbPort },
