@@ -23,3 +23,7 @@ INSERT INTO PANELNOTES VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 1, 'Point
 INSERT INTO PANELNOTES VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 1, 'Point 8', 'Smoke detector tested yearly.', 'Zone notes');
 
 INSERT INTO CustomTextDetails VALUES ('Prepared for the installer', 'Keep with the panel', 'Confidential');
+
+-- The account note of the panel (type 2) and the system note of all panels (type 3).
+INSERT INTO PANELNOTES VALUES ('A1B2C3D4-0000-4000-8000-000000006412', 2, '', 'Call the owner before any dispatch; spare keys at the bakery counter.', 'Account notes');
+INSERT INTO PANELNOTES VALUES ('', 3, '', 'All panels are to be tested each spring.', 'System notes');

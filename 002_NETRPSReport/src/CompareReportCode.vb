@@ -81,7 +81,7 @@ Public Class CompareReportCode
     Private Sub CompareReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim cnt As Integer
         ' Need to change the columns names in report section 2 like Source and Target
-        For cnt = 1 To CompReport.ReportDefinition.Sections("Section2").ReportObjects.Count - 1 Step 1
+        For cnt = 1 To CompReport.ReportDefinition.Sections("Section2").ReportObjects.Count Step 1
             If CompReport.ReportDefinition.Sections("Section2").ReportObjects(cnt - 1).Kind = ReportObjectKind.TextObject Then
                 Dim objText As TextObject = CType(CompReport.ReportDefinition.Sections("Section2").ReportObjects(cnt - 1), TextObject)
 

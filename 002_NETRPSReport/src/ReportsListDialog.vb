@@ -333,8 +333,8 @@ ErrSectionHandler:
 
     Private Sub ReportsListDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         filepath = ReadFromRegistry("RPS", "Setup", "LogoPath", "")
-        ' FileMode.Open throws if the file at the registry path does not exist, and this handler
-        ' has no error trap.
+        ' Only an existing logo file is read, as in the other report windows.
+        If System.IO.File.Exists(filepath) Then
         Dim logo As New System.IO.FileStream(filepath, System.IO.FileMode.Open)
         Dim br As New System.IO.BinaryReader(logo)
 
@@ -347,92 +347,55 @@ ErrSectionHandler:
 
         logo.Close()
         br.Close()
+        End If
         Me.masterReport.SetDataSource(LogoTable)
         ' Unchecks every item so the dialog always opens with nothing selected.
         BtnClear_Click(Me, New System.EventArgs)
     End Sub
-    ' -----------------------------------------------------------------------------
-    ' -- sub :ExportReports
-    ' Purpose : Export the Reports
-    ' -----------------------------------------------------------------------------
-    Private Function ExportReports(ByVal eCurrentFormat As ExportFormats, _
-                   ByVal sFileName As String, _
-                   ByVal sFileExtension As String, _
-                   ByVal frmSaveFile As frmFile, _
-                   ByVal sMasterReportName As String)
+    ''' <summary>
+    ''' Builds the checked report into the master report and exports it (modExportPrint).
+    ''' </summary>
+    Private Function ExportReports(ByVal eCurrentFormat As ExportFormats, ByVal sFileName As String, ByVal sFileExtension As String, _
+                                   ByVal frmSaveFile As frmFile, ByVal sMasterReportName As String) As Long
         BuildMainReport()
+        Return modExportPrint.ExportReports(masterReport, eCurrentFormat, sFileName, sFileExtension, frmSaveFile, sMasterReportName)
+    End Function
 
-        Dim oDestinationOptions As DiskFileDestinationOptions
-        Dim oExportOptions As ExportOptions
-        Dim oPDFFormatOptions As New PdfRtfWordFormatOptions
-        Dim oHTMLFormatOptions As New HTMLFormatOptions
-        oPDFFormatOptions.FirstPageNumber = 1
-        ' The report is built first so the engine can count its pages. The range 1 to the last
-        ' page exports the whole report. These options are shared by PDF, RTF and Word.
-        oPDFFormatOptions.LastPageNumber = _
-                        masterReport.FormatEngine.GetLastPageNumber(New ReportPageRequestContext)
-        oPDFFormatOptions.UsePageRange = True
-        oExportOptions = masterReport.ExportOptions
-        oDestinationOptions = New DiskFileDestinationOptions()
-
-        ' Only the last four characters are compared, so "report.pdf" with ".pdf" is kept and
-        ' "report" becomes "report.pdf". A name shorter than four characters throws
-        ' ArgumentOutOfRangeException.
-        If sFileName.Substring(sFileName.Length - 4, 4) = sFileExtension Then
-            oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName
-        Else
-            oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName & sFileExtension
-        End If
-        oExportOptions.DestinationOptions = oDestinationOptions
-        oExportOptions.ExportDestinationType = ExportDestinationType.DiskFile
-        Dim sDescription As String
-
-        ' A format not listed exports nothing and leaves sDescription as Nothing, yet the callback
-        ' below still runs.
-        Select Case eCurrentFormat
-            Case ExportFormats.efPDF
-                oExportOptions.ExportFormatType = ExportFormatType.PortableDocFormat
-                oExportOptions.FormatOptions = oPDFFormatOptions
-                masterReport.Export(oExportOptions)
-                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
-                                    "' " & ReportText(1002)
-
-            Case ExportFormats.efRTF
-                oExportOptions.ExportFormatType = ExportFormatType.RichText
-                oExportOptions.FormatOptions = oPDFFormatOptions
-                masterReport.Export(oExportOptions)
-                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
-                                                "' " & ReportText(1003)
-
-            Case ExportFormats.efHTML
-                ' HTML is written with ExportToDisk to the name exactly as given, so the extension
-                ' handling above does not apply to it.
-                Dim sHTMLFile As String = frmSaveFile.lstFileName.Path & "\" & sFileName
-                masterReport.ExportToDisk(ExportFormatType.HTML40, sHTMLFile)
-                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
-                                    "' " & ReportText(1006)
-
-            Case ExportFormats.efExcel
-                oExportOptions.ExportFormatType = ExportFormatType.Excel
-                oExportOptions.FormatOptions = New ExcelFormatOptions
-                masterReport.Export(oExportOptions)
-                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
-                                    "' " & ReportText(1005)
-
-            Case ExportFormats.efWord
-                oExportOptions.ExportFormatType = ExportFormatType.WordForWindows
-                oExportOptions.FormatOptions = oPDFFormatOptions
-                masterReport.Export(oExportOptions)
-                sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
-                                    "' " & ReportText(1007)
-        End Select
-
-        Dim retVal As Long
-        retVal = goClientCallback.CallBack(34S, String.Empty, sDescription, _
-                                            gAcctInfo.PanelGUID, gAcctInfo.PanelTypeName, _
-                                            gAcctInfo.AccountName)
-        ' The Long result is converted to Boolean, so any nonzero return raises the error.
-        If retVal Then Err.Raise(-2147214801)
+    ''' <summary>
+    ''' Prints every checked report in list order, each built as for Save As, with progress in the
+    ''' status bar, and tells the host of each; 0, or the error number after it has been shown and logged.
+    ''' </summary>
+    Private Function PrintReports() As Long
+        On Error GoTo ErrorHandler
+        Dim iCTReports As Integer
+        Dim currentReport As Integer = 1
+        For iCTReports = 0 To ChkListBoxCollection.Items.Count - 1
+            If ChkListBoxCollection.GetItemChecked(iCTReports) Then
+                StatusBar.Text = ReportText(987) & " " & CStr(currentReport) & " " & ReportText(989) & " " & _
+                                 CStr(ChkListBoxCollection.CheckedItems.Count) & " - " & ChkListBoxCollection.Items.Item(iCTReports)
+                Me.Refresh()
+                PanelReportsTable.Clear()
+                gbSecPasscode = (ChkListBoxCollection.Items(iCTReports) = gsSecPasscode)
+                If DisplayReport(gcolMasterReports.Item(iCTReports + 1), PanelReportsTable) <> 0 Then Err.Raise(vbObjectError + 6303)
+                BuildMainReport()
+                masterReport.PrintToPrinter(1, False, 0, 0)
+                If goClientCallback.CallBack(34S, String.Empty, "'" & gAcctInfo.AccountName & " - " & gAcctInfo.Title & "' " & ReportText(1001) & " Printer", _
+                                             gAcctInfo.PanelGUID, gAcctInfo.PanelTypeName, gAcctInfo.AccountName) <> 0 Then Err.Raise(vbObjectError + 6703)
+                currentReport = currentReport + 1
+            End If
+        Next iCTReports
+ExitHandler:
+        StatusBar.Text = ReportText(988)
+        Exit Function
+ErrorHandler:
+        PrintReports = Err.Number
+        With gErrObj
+            .Add(Err.Number.ToString, , , , Today, TimeOfDay, , "mcMODULE_NAME", "PrintReports()", , , , , gWarningLevel)
+            .AddlText = ""
+            .MsgBox_Renamed()
+            .LogError()
+        End With
+        Resume ExitHandler
     End Function
 
 End Class

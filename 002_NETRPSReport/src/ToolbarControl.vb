@@ -299,9 +299,9 @@ Public Class ToolbarControl
 
             ' When gComapareReport is set, the Customize button is left off the strip.
             If gComapareReport Then
-                ToolStrip1.Items.AddRange(New ToolStripItem() {obtnPrint, obtnSaveAs, obtnZoom, obtnMultiple, obtnSearch, obtnFirst, obtnPrevious, obtnNext, obtnLast, obtnGoto})
+                ToolStrip1.Items.AddRange(New ToolStripItem() {obtnPrint, obtnChangeLogo, obtnSaveAs, obtnZoom, obtnMultiple, obtnSearch, obtnFirst, obtnPrevious, obtnNext, obtnLast, obtnGoto})
             Else
-                ToolStrip1.Items.AddRange(New ToolStripItem() {obtnPrint, obtnSaveAs, obtnZoom, obtnMultiple, obtnSearch, obtnFirst, obtnPrevious, obtnNext, obtnLast, obtnGoto, obtnCustomize})
+                ToolStrip1.Items.AddRange(New ToolStripItem() {obtnPrint, obtnChangeLogo, obtnSaveAs, obtnZoom, obtnMultiple, obtnSearch, obtnFirst, obtnPrevious, obtnNext, obtnLast, obtnGoto, obtnCustomize})
             End If
 
             ToolStrip1.Refresh()

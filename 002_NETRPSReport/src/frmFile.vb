@@ -226,7 +226,7 @@ HandleError:
 		cboFormat.SelectedIndex = FileFormat
 		lstFileName.Pattern = "*" & GetFileExtension(FileFormat)
 		'UPGRADE_WARNING: Couldn't resolve default property of object ReadFromRegistry(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		i = CShort(ReadFromRegistry("RPS", "Setup", "ReportFormat", ""))
+		i = CShort(ReadFromRegistry("RPS", "Setup", "ReportFormat", "-1"))
 
 		' A stored index of 0 or more ticks Apply To All and replaces the caller's FileFormat as
 		' the selection. A stored -1 selects the first format.

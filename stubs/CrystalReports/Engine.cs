@@ -34,6 +34,7 @@ namespace CrystalDecisions.CrystalReports.Engine
         /// <summary>Position in twips; a text line is 240 twips high, a character 120 wide.</summary>
         public int Top { get; set; }
         public int Left { get; set; }
+        public int Width { get; set; }
         public int Height { get; set; }
         public abstract ReportObjectKind Kind { get; }
         public ObjectFormat ObjectFormat { get; } = new ObjectFormat();
@@ -140,11 +141,21 @@ namespace CrystalDecisions.CrystalReports.Engine
         public int GetLastPageNumber(ReportPageRequestContext context) => report.FormatPages().Count;
     }
 
-    /// <summary>One formatted line of a page.</summary>
+    /// <summary>One formatted line of a page: its text, its cells (the texts of its objects, or of
+    /// a table row's columns) and what is drawn from it (logos and boxes, in twips from the line).</summary>
     internal class PageLine
     {
         public string Text;
         public bool Bold;
+        public List<string> Cells = new List<string>();
+        public List<Drawing> Drawings = new List<Drawing>();
+    }
+
+    /// <summary>An image (a bound picture's bytes) or, without one, a box.</summary>
+    internal class Drawing
+    {
+        public byte[] Image;
+        public int Left, Width, Height;
     }
 
     public class ReportDocument : Component
@@ -200,6 +211,7 @@ namespace CrystalDecisions.CrystalReports.Engine
                     obj.Top = (int?)o.Attribute("Top") ?? 0;
                     obj.Left = (int?)o.Attribute("Left") ?? 0;
                     obj.Height = (int?)o.Attribute("Height") ?? LineTwips;
+                    obj.Width = (int?)o.Attribute("Width") ?? 0;
                     section.ReportObjects.Items.Add(obj);
                 }
                 definition.Sections.Items.Add(section);
@@ -233,9 +245,15 @@ namespace CrystalDecisions.CrystalReports.Engine
 
         public void Export() => Export(ExportOptions);
 
-        public void Export(ExportOptions options) => throw new NotImplementedException("Export");
+        /// <summary>Writes the formatted pages to the disk file of the options in their format.</summary>
+        public void Export(ExportOptions options) =>
+            ExportToDisk(options.ExportFormatType, ((DiskFileDestinationOptions)options.DestinationOptions).DiskFileName);
 
-        public void ExportToDisk(ExportFormatType formatType, string fileName) => throw new NotImplementedException("ExportToDisk");
+        public void ExportToDisk(ExportFormatType formatType, string fileName) => Exporter.Write(FormatPages(), formatType, fileName);
+
+        /// <summary>Prints the pages (all when startPageN is 0) on the machine's default printer.</summary>
+        public void PrintToPrinter(int nCopies, bool collated, int startPageN, int endPageN) =>
+            Printer.Print(FormatPages(), GetType().Name, nCopies, startPageN, endPageN);
 
         /// <summary>Each page: its page header, its share of the report header, the details (once
         /// per row of the bound table, once when there is none; a subreport there prints as a
@@ -292,16 +310,27 @@ namespace CrystalDecisions.CrystalReports.Engine
             count = Math.Max(count, section.Height / LineTwips);
             for (int line = 0; line < count; line++)
             {
+                var pageLine = new PageLine();
                 var text = new StringBuilder();
                 foreach (ReportObject o in shown.Where(o => !(o is SubreportObject) && o.Top / LineTwips == line).OrderBy(o => o.Left))
                 {
+                    if (o is BoxObject box)
+                    {
+                        pageLine.Drawings.Add(new Drawing { Left = box.Left, Width = box.Width, Height = box.Bottom - box.Top });
+                    }
+                    else if (o is BlobFieldObject blob && row != null && row.Table.Columns.Contains(blob.Field) && row[blob.Field] is byte[] image)
+                    {
+                        pageLine.Drawings.Add(new Drawing { Image = image, Left = blob.Left, Width = blob.Width, Height = blob.Height });
+                    }
                     string value = ObjectText(o, row, page, pages);
                     if (value.Length > 0)
                     {
                         text.Append(' ', Math.Max(text.Length > 0 ? 1 : 0, o.Left / CharTwips - text.Length)).Append(value);
+                        pageLine.Cells.Add(value);
                     }
                 }
-                lines.Add(new PageLine { Text = text.ToString() });
+                pageLine.Text = text.ToString();
+                lines.Add(pageLine);
             }
             foreach (SubreportObject o in shown.OfType<SubreportObject>())
             {
@@ -351,6 +380,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             {
                 Text = string.Join("  ", r.Select((c, j) => c.PadRight(widths[j]))).TrimEnd(),
                 Bold = headings[i],
+                Cells = r.ToList(),
             }).ToList();
         }
     }

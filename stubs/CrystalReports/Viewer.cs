@@ -2,7 +2,7 @@
 // control. It shows the pages its report source formats, one at a time, with page navigation,
 // zoom and text search. Its children are, in this order: 0 the PageView (a tab control whose page
 // shows the report page), 1 a splitter, 2 the viewer's toolbar, 3 the group tree, 4 the tool panel,
-// 5 the status bar (current page, page count, zoom).
+// 5 the status bar (current page, page count, zoom). Pages show their logos and boxes.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -78,7 +78,8 @@ namespace CrystalDecisions.Windows.Forms
         /// no further line holds it (the next search starts again at the first page).</summary>
         public bool SearchForText(string text) => pageView.Search(text);
 
-        public void PrintReport() => throw new NotImplementedException("PrintReport");
+        /// <summary>Prints the report on the machine's default printer.</summary>
+        public void PrintReport() => (reportSource as ReportDocument)?.PrintToPrinter(1, false, 0, 0);
 
         private void UpdateStatus(object sender, EventArgs e)
         {
@@ -200,15 +201,7 @@ namespace CrystalDecisions.Windows.Forms
                 {
                     return;
                 }
-                int x = font.Height * 2, y = font.Height * 2;
-                for (int i = 0; i < lines.Count; i++, y += font.Height)
-                {
-                    if (i == marked)
-                    {
-                        e.Graphics.FillRectangle(Brushes.Yellow, 0, y, Width, font.Height);
-                    }
-                    TextRenderer.DrawText(e.Graphics, lines[i].Text, lines[i].Bold ? bold : font, new Point(x, y), Color.Black, TextFormatFlags.NoPrefix);
-                }
+                PagePainter.Paint(e.Graphics, lines, font, bold, font.Height * 2, font.Height * 2, marked);
             }
         }
     }
