@@ -1,79 +1,14 @@
 Imports CrystalDecisions.Windows.Forms
 Imports NET_RPSReport
 
-' The panel report as the main program runs it: clsReporter created by its ProgId, the callback
-' object handed in, the panel set, StartPanelReport showing the modal viewer. A timer on the test's
-' thread works the windows while they are shown, one step a tick (a step returns False to be
-' tried again at the next tick); the settings and data are the run's (scripts/setup.d).
+' The panel report as the main program runs it (ReportHost): the panel set, StartPanelReport
+' showing the modal viewer.
 Public Class PanelReportTests
     Private Const PANEL As String = "A1B2C3D4-0000-4000-8000-000000006412"
 
-    ''' <summary>The host's one reporter (a finalized reporter releases the report's shared objects).</summary>
-    Private Shared ReadOnly reporter As Object = CreateObject("clsReporter_NET.clsReporter")
-
-    ''' <summary>The program folder, where the report loads the PIF assembly from, ends in a separator
-    ''' (the program's path is joined to it as is); the test runner's domain is set up without one.</summary>
-    Shared Sub New()
-        Dim setup As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain)
-        setup.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
-    End Sub
-
-    Public Class HostCallback
-        Public ReadOnly Calls As New List(Of String)
-
-        Public Function CallBack(ByVal code As Short, ByVal unused As String, ByVal text As String, ByVal guid As String, ByVal name As String) As Integer
-            Calls.Add(code & " " & text)
-            Return 0
-        End Function
-
-        Public Function CallBack(ByVal code As Short, ByVal unused As String, ByVal text As String, ByVal guid As String, ByVal type As String, ByVal name As String) As Integer
-            Return CallBack(code, unused, text, guid, name)
-        End Function
-    End Class
-
-    ''' <summary>Starts the panel report of the panel and works its windows with the steps; the
-    ''' Start function's result. Whatever is still shown after the steps (or a failed one) is closed.</summary>
     Private Shared Function RunPanelReport(ByVal panelGuid As String, ByVal callback As HostCallback, ByVal ParamArray steps() As Func(Of Boolean)) As Object
-        Dim host As Object = callback
-        reporter.CallBack(host)
         reporter.PanelGUID = panelGuid
-        Dim failure As Exception = Nothing
-        Dim nextStep As Integer = 0
-        Dim started As Date = Now
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick,
-            Sub()
-                Try
-                    If nextStep < steps.Length And Now < started.AddSeconds(60) Then
-                        If steps(nextStep)() Then nextStep += 1
-                        Return
-                    End If
-                    If nextStep < steps.Length Then Throw New TimeoutException("step " & nextStep)
-                Catch ex As Exception
-                    failure = ex
-                    nextStep = steps.Length
-                End Try
-                For Each form As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-                    form.Close()
-                Next
-            End Sub
-        timer.Start()
-        Dim result As Object = reporter.StartPanelReport()
-        timer.Dispose()
-        If failure IsNot Nothing Then Throw New Exception("while the windows were shown", failure)
-        Return result
-    End Function
-
-    Private Shared Function Shown(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control) As T
-        For Each child As Control In parent.Controls
-            Dim found As T = If(TypeOf child Is T, CType(child, T), Find(Of T)(child))
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
+        Return RunReport(Function() reporter.StartPanelReport(), callback, steps)
     End Function
 
     Private Shared Function Reports() As ListBox
@@ -92,16 +27,8 @@ Public Class PanelReportTests
         Return Find(Of ToolStrip)(Find(Of ToolbarControl)(Shown(Of Viewer)()))
     End Function
 
-    ''' <summary>A click on the viewer's toolbar button with this tag, as a mouse click makes it
-    ''' (through the tool strip's ItemClicked).</summary>
     Private Shared Sub Click(ByVal tag As String)
-        Dim button As ToolStripItem = Toolbar().Items.Cast(Of ToolStripItem)().First(Function(item) tag.Equals(item.Tag))
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Toolbar(), {New ToolStripItemClickedEventArgs(button)})
-    End Sub
-
-    ''' <summary>Runs the action once this step is over: for one that opens a modal dialog.</summary>
-    Private Shared Sub Later(ByVal action As Action)
-        Shown(Of Viewer)().BeginInvoke(action)
+        ClickTool(Shown(Of Viewer)(), tag)
     End Sub
 
     Private Shared Function Loaded() As Boolean
@@ -109,8 +36,7 @@ Public Class PanelReportTests
     End Function
 
     Private Shared Function Showing(ByVal text As String) As Boolean
-        ReportViewer().ShowFirstPage()
-        Return ReportViewer().SearchForText(text)
+        Return ReportHost.Showing(Shown(Of Viewer)(), text)
     End Function
 
     <Fact>
