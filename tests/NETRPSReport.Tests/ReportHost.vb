@@ -52,7 +52,7 @@ Public Module ReportHost
                         running = False
                         Return
                     End If
-                    If nextStep < steps.Length Then Throw New TimeoutException("step " & nextStep)
+                    If nextStep < steps.Length Then Throw New TimeoutException("step " & nextStep & ", windows: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name)))
                 Catch ex As Exception
                     failure = ex
                     nextStep = steps.Length

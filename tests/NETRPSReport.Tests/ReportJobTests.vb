@@ -122,4 +122,217 @@ Public Class ReportJobTests
         Assert.Equal({"34 " & ACCOUNT & " exported to PDF", "34 'Harbor Street Bakery - Zone Points Reports' exported to PDF",
                       "34 " & ACCOUNT & " printed to Printer", "34 'Harbor Street Bakery - Zone Points Reports' printed to Printer"}, callback.Calls.Skip(1))
     End Sub
+    ''' <summary>Chooses the file in the open file dialog (once it is shown).</summary>
+    Private Shared Function ChooseFile(ByVal path As String) As Boolean
+        Dim dialog As Form = ShownNamed("DialogForm")
+        If dialog Is Nothing Then Return False
+        Dim name As ComboBox = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) And c.DropDownStyle = ComboBoxStyle.DropDown)
+        name.Text = path
+        DirectCast(dialog.AcceptButton, Button).PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>The text of the message box shown, or Nothing; the box is closed.</summary>
+    Private Shared Function Message() As String
+        Dim box As Form = ShownNamed("MessageBoxForm")
+        If box Is Nothing Then Return Nothing
+        Dim text As String = box.Text & ": " & CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+        box.Close()
+        Return text
+    End Function
+
+    <Fact>
+    Public Sub ChangeLogo_StoresAndShowsAnImage_RefusesAnyOtherFile()
+        Dim logo As String = IO.Path.Combine(exports, "logo.png"), notImage As String = IO.Path.Combine(exports, "logo.txt")
+        Using bitmap As New Drawing.Bitmap(40, 20)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(bitmap)
+                g.Clear(Drawing.Color.Red)
+            End Using
+            bitmap.Save(logo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        IO.File.WriteAllText(notImage, "not an image")
+        Dim result As Object = PanelReport(
+            Function()
+                Later(Sub() ClickTool(Shown(Of Viewer)(), "BtnChangeLogo"))
+                Return True
+            End Function,
+            Function() ChooseFile(notImage),
+            Function()
+                ' Image.FromFile throws: the file is not stored.
+                If ShownNamed("DialogForm") IsNot Nothing Then Return False
+                Assert.Null(Setting("LogoPath"))
+                Later(Sub() ClickTool(Shown(Of Viewer)(), "BtnChangeLogo"))
+                Return True
+            End Function,
+            Function() ChooseFile(logo),
+            Function()
+                If Setting("LogoPath") <> logo Then Return False
+                ' The logo is drawn on the first page.
+                Dim viewer As Control = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(Shown(Of Viewer)())
+                CType(viewer, CrystalDecisions.Windows.Forms.CrystalReportViewer).ShowFirstPage()
+                Dim paper As Control = Find(Of TabPage)(viewer).Controls(0).Controls(0)
+                Using page As New Drawing.Bitmap(paper.Width, paper.Height)
+                    paper.DrawToBitmap(page, New Drawing.Rectangle(0, 0, page.Width, page.Height))
+                    Assert.Contains(Enumerable.Range(0, 200).SelectMany(Function(x) Enumerable.Range(0, 100).Select(Function(y) page.GetPixel(x, y))), Function(c) c.R > 200 And c.G < 60)
+                End Using
+                Shown(Of Viewer)().Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+    End Sub
+
+    <Fact>
+    Public Sub Customize_ChangesThePrintHeader_RefusesHeightsBelowTheDefaultsOrPastThePage()
+        Dim dialog As Form = Nothing
+        Dim update As Action = Sub() DirectCast(Named(dialog, "btnUpdate"), Button).PerformClick()
+        Dim result As Object = PanelReport(
+            Function()
+                Later(Sub() ClickTool(Shown(Of Viewer)(), "BtnCustomize"))
+                Return True
+            End Function,
+            Function()
+                dialog = Shown(Of EditAccountInformation)()
+                If dialog Is Nothing Then Return False
+                Assert.Equal("2160", Named(dialog, "txtHeaderHeight").Text)
+                Named(dialog, "txtHeaderHeight").Text = "1000"
+                Later(update)
+                Return True
+            End Function,
+            Function()
+                Dim text As String = Message()
+                If text Is Nothing Then Return False
+                Assert.Equal("Customize Print Option: The heights must not be below the defaults (2160,240)", text)
+                Named(dialog, "txtHeaderHeight").Text = "20000"
+                Later(update)
+                Return True
+            End Function,
+            Function()
+                Dim text As String = Message()
+                If text Is Nothing Then Return False
+                Assert.Equal("Customize Print Option: The header and footer do not fit on the page. Largest total height (14400)", text)
+                Named(dialog, "txtHeaderHeight").Text = "2400"
+                DirectCast(Named(dialog, "chkAccountName"), CheckBox).Checked = False
+                DirectCast(Named(dialog, "chkDefaultCustomText"), CheckBox).Checked = False
+                Named(dialog, "txtCustomText1").Text = "Night shift"
+                Later(update)
+                Return True
+            End Function,
+            Function()
+                If Shown(Of EditAccountInformation)() IsNot Nothing Then Return False
+                Assert.True(Showing(Shown(Of Viewer)(), "Night shift"))
+                Assert.False(Showing(Shown(Of Viewer)(), "Harbor Street Bakery"))
+                Shown(Of Viewer)().Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+    End Sub
+
+    <Fact>
+    Public Sub NoteReports_ShowTheAccountNoteAndTheSystemNote_AndPrint()
+        Dim jobs As Integer = Printed().Length
+        reporter.PanelGUID = PANEL
+        Dim result As Object = RunReport(Function() reporter.StartAccountNoteReport(), callback,
+            Function()
+                Dim window As NotesReportsForm = Shown(Of NotesReportsForm)()
+                If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, "Call the owner before any dispatch"))
+                Assert.True(Showing(window, "Harbor Street Bakery"))
+                ClickTool(window, "BtnPrint")
+                window.Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+        Assert.True(PrintedCount(jobs + 1))
+        result = RunReport(Function() reporter.StartSystemNoteReport(), callback,
+            Function()
+                Dim window As NotesReportsForm = Shown(Of NotesReportsForm)()
+                If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, "All panels are to be tested each spring."))
+                window.Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+        Assert.Equal({"34 'Account Note Report - Harbor Street Bakery' printed to Printer"}, callback.Calls)
+    End Sub
+
+    ''' <summary>A grid file of the host: one row a line, cells separated by tabs.</summary>
+    Private Function Grid(ByVal ParamArray rows() As String) As vsFlexArray
+        Dim file As String = IO.Path.Combine(exports, "grid.txt")
+        IO.File.WriteAllLines(file, rows)
+        Return vsFlexArray.FromFile(file)
+    End Function
+
+    <Fact>
+    Public Sub CompareReport_ShowsTheComparedItemsUnderTheTitlesOfBothSides_AndPrints()
+        Dim jobs As Integer = Printed().Length
+        Dim data As vsFlexArray = Grid("Page" & vbTab & "Parameter" & vbTab & "Item" & vbTab & "Panel 2.01" & vbTab & "File 2.03",
+                                       "Timers" & vbTab & "Exit Delay" & vbTab & "Seconds" & vbTab & "30" & vbTab & "45")
+        reporter.PanelGUID = PANEL
+        Dim result As Object = RunReport(Function() reporter.StartCompareReport(data), callback,
+            Function()
+                Dim window As CompareReportCode = Shown(Of CompareReportCode)()
+                If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, "Panel 2.01"))
+                Assert.True(Showing(window, "File 2.03"))
+                Assert.True(Showing(window, "Exit Delay"))
+                ClickTool(window, "BtnPrint")
+                window.Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+        Assert.True(PrintedCount(jobs + 1))
+        Assert.Single(callback.Calls)
+    End Sub
+
+    ''' <summary>A list of rows of the host's grid, with its fixed column 0, of that many columns.</summary>
+    Private Function ListGrid(ByVal columns As Integer) As vsFlexArray
+        Return Grid(String.Join(vbTab, Enumerable.Range(0, columns).Select(Function(c) "H" & c)),
+                    String.Join(vbTab, Enumerable.Range(0, columns).Select(Function(c) "V" & c)))
+    End Function
+
+    <Fact>
+    Public Sub ListReport_ShowsEveryColumnOfTheGrid_PrintsAndSaves()
+        Dim jobs As Integer = Printed().Length
+        Dim data As vsFlexArray = ListGrid(12)
+        Dim result As Object = RunReport(Function() reporter.StartListReport(data, "Panel List"), callback,
+            Function()
+                Dim window As PrintListCrystalReport = Shown(Of PrintListCrystalReport)()
+                If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, "Panel List"))
+                Assert.True(Showing(window, "V1  V2"))
+                Assert.True(Showing(window, "V10  V11"))
+                ClickTool(window, "BtnPrint")
+                Later(Sub() ClickTool(window, "BtnSaveAs"))
+                Return True
+            End Function,
+            Function() SaveAs("Panels", 2),
+            Function()
+                If ShownNamed("frmFile") IsNot Nothing Then Return False
+                Shown(Of PrintListCrystalReport)().Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+        Assert.True(PrintedCount(jobs + 1))
+        Dim sheet As String = Text.Encoding.Default.GetString(IO.File.ReadAllBytes(IO.Path.Combine(exports, "Panels.xls")))
+        Assert.StartsWith(ChrW(9) & ChrW(0), sheet)
+        Assert.Contains("V11", sheet)
+        Assert.Equal({"34 'Panel List' printed to Printer", "34 'Panel List' exported to Excel"}, callback.Calls)
+    End Sub
+
+    ''' <summary>Column 0 of the grid is its fixed column; the others are the list's, 1 to 41.</summary>
+    <Theory>
+    <InlineData(2)>
+    <InlineData(42)>
+    Public Sub ListReport_ShowsTheColumnsAfterTheFixedOne(ByVal columns As Integer)
+        Dim data As vsFlexArray = ListGrid(columns)
+        RunReport(Function() reporter.StartListReport(data, "Columns"), callback,
+            Function()
+                Dim window As PrintListCrystalReport = Shown(Of PrintListCrystalReport)()
+                If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, "V" & (columns - 1)))
+                Assert.False(Showing(window, "V0"))
+                window.Close()
+                Return True
+            End Function)
+    End Sub
 End Class
