@@ -181,6 +181,18 @@ Public Class ReportJobTests
         Assert.Equal(0, CInt(result))
     End Sub
 
+    ''' <summary>A step: the message box refusing the heights, then the next entry.</summary>
+    Private Shared Function Refusal(ByVal expected As String, ByVal nextEntry As Action, ByVal update As Action) As Func(Of Boolean)
+        Return Function()
+                   Dim text As String = Message()
+                   If text Is Nothing Then Return False
+                   Assert.Equal("Customize Print Option: " & expected, text)
+                   nextEntry()
+                   If update IsNot Nothing Then Later(update)
+                   Return True
+               End Function
+    End Function
+
     <Fact>
     Public Sub Customize_ChangesThePrintHeader_RefusesHeightsBelowTheDefaultsOrPastThePage()
         Dim dialog As Form = Nothing
@@ -198,19 +210,9 @@ Public Class ReportJobTests
                 Later(update)
                 Return True
             End Function,
+            Refusal("The heights must not be below the defaults (2160,240)", Sub() Named(dialog, "txtHeaderHeight").Text = "20000", update),
+            Refusal("The header and footer do not fit on the page. Largest total height (14400)", Sub() Named(dialog, "txtHeaderHeight").Text = "2400", Nothing),
             Function()
-                Dim text As String = Message()
-                If text Is Nothing Then Return False
-                Assert.Equal("Customize Print Option: The heights must not be below the defaults (2160,240)", text)
-                Named(dialog, "txtHeaderHeight").Text = "20000"
-                Later(update)
-                Return True
-            End Function,
-            Function()
-                Dim text As String = Message()
-                If text Is Nothing Then Return False
-                Assert.Equal("Customize Print Option: The header and footer do not fit on the page. Largest total height (14400)", text)
-                Named(dialog, "txtHeaderHeight").Text = "2400"
                 DirectCast(Named(dialog, "chkAccountName"), CheckBox).Checked = False
                 DirectCast(Named(dialog, "chkDefaultCustomText"), CheckBox).Checked = False
                 Named(dialog, "txtCustomText1").Text = "Night shift"
