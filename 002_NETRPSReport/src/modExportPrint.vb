@@ -45,6 +45,9 @@ ErrorHandler:
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Print of frmPrint, which nothing opens (ReportsListDialog prints its checked reports itself).
+    ''' </summary>
     Function PrintReports() As Long
         Throw New NotImplementedException("PrintReports")
     End Function
