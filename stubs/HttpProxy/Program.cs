@@ -35,7 +35,7 @@ namespace HttpProxy
                     writer.Write(credentials == expected
                         ? "HTTP/1.1 200 OK\r\nContent-Type: text/html\r\n"
                         : "HTTP/1.1 407 Proxy Authentication Required\r\nProxy-Authenticate: Basic realm=\"proxy\"\r\n");
-                    writer.Write("Content-Length: {0}\r\nConnection: close\r\n\r\n{1}", body.Length, body);
+                    writer.Write("Content-Length: {0}\r\nConnection: close\r\nProxy-Connection: close\r\n\r\n{1}", body.Length, body);
                 }
             }
         }
