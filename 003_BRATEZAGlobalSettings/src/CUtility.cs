@@ -462,7 +462,8 @@ namespace BRATEZA.GlobalSettings
 
                 string[] sDateTimeSplit;
                 sDateTimeSplit = sDateTime.Split(separators);
-                // PM adds 12 to the hour; AM or a missing seventh part leaves it unchanged.
+                // PM adds 12 to the hour; AM or a missing seventh part leaves it unchanged. With AM
+                // or PM, 12 counts as 0 first, so 12 AM is 00 and 12 PM is 12.
                 if (sDateTimeSplit.Length > 6 && string.Compare(sDateTimeSplit[6], "PM", true) == 0)
                 {
                     nAdd = 12;
@@ -470,7 +471,12 @@ namespace BRATEZA.GlobalSettings
                 
                 if (sDateTimeSplit.Length >= 4)
                 {
-                    nHour = Int32.Parse(sDateTimeSplit[3]) + nAdd;
+                    nHour = Int32.Parse(sDateTimeSplit[3]);
+                    if (sDateTimeSplit.Length > 6 && nHour == 12)
+                    {
+                        nHour = 0;
+                    }
+                    nHour += nAdd;
                 }
                 if (sDateTimeSplit.Length >= 5)
                 {

@@ -86,6 +86,10 @@ namespace BRATEZAGlobalSettings.Tests
             Assert.Equal(date, parsed);
             Assert.True(CUtility.ConvertCustomToPCFormat("03/05/1969 14:15", "MM/dd/yyyy", out parsed));
             Assert.Equal(new DateTime(1969, 3, 5, 14, 15, 0), parsed);
+            Assert.True(CUtility.ConvertCustomToPCFormat("05/03/2024 12:30:00 PM", "dd/MM/yyyy", out parsed));
+            Assert.Equal(new DateTime(2024, 3, 5, 12, 30, 0), parsed);
+            Assert.True(CUtility.ConvertCustomToPCFormat("05/03/2024 12:30:00 AM", "dd/MM/yyyy", out parsed));
+            Assert.Equal(new DateTime(2024, 3, 5, 0, 30, 0), parsed);
             Assert.False(CUtility.ConvertCustomToPCFormat("31/02/2024", "dd/MM/yyyy", out parsed));
 
             DateTime friday = new DateTime(2024, 1, 26), next = DateTime.MinValue;

@@ -45,6 +45,11 @@ namespace NetCustomUI.Tests
             panel[1] = panel[2] = panel[9] = panel[35] = 1;
             Assert.Equal(new[] { 100, 101, 102 }, reader.GetItemNoForOffset(0, 0, account, panel));
             Assert.Equal(new[] { 101 }, reader.GetItemNoForOffset(8, 0, new byte[2], new byte[] { 0, 1 }));
+
+            reader = Load("<Items>\nx,1,200,2,3\nx,2,201,2,3\n</Items>\n", out loaded);
+            panel = new byte[12];
+            panel[1] = panel[6] = 1;
+            Assert.Equal(new[] { 200, 201 }, reader.GetItemNoForOffset(0, 0, new byte[12], panel));
         }
 
         [Fact]

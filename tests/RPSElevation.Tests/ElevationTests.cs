@@ -56,10 +56,18 @@ namespace RPSElevation.Tests
 
             string output = Run(registry);
 
-            Assert.Contains("Installing USB drivers. Please wait..", output);
-            Assert.Contains("dpinst stand-in: installing driver packages from " + drivers, output);
+            // Under Mono the version is the kernel's: 006's own rule decides for this machine.
             Version os = Environment.OSVersion.Version;
-            Assert.Contains(os.Major == 6 && os.Minor == 1 ? "with switches '/S'" : "with switches '/SW'", output);
+            if (os.Major >= 6)
+            {
+                Assert.Contains("Installing USB drivers. Please wait..", output);
+                Assert.Contains("dpinst stand-in: installing driver packages from " + drivers, output);
+                Assert.Contains(os.Major == 6 && os.Minor == 1 ? "with switches '/S'" : "with switches '/SW'", output);
+            }
+            else
+            {
+                Assert.DoesNotContain("Installing USB drivers", output);
+            }
             Assert.Contains("Applying initial settings to RPS. Please wait..", output);
             Assert.Contains("ramvmain <command> <arguments>", output);
             Assert.Contains("Exit code:    0", output);

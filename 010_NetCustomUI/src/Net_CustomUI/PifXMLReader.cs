@@ -272,11 +272,11 @@ namespace Net_CustomUI
                             PIFItem item = PIFItems.FirstOrDefault(item1 => (count + offset >= item1.Offset && count + offset <= (item1.Offset + item1.TotalItemSize - 1)));
                             if (item != null)
                             {
-                                // Together with the loop increment this moves TotalItemSize bytes
-                                // past the differing byte, so one difference adds one entry.
-                                // Example: a difference at byte 8 in a 24-byte item resumes at
-                                // byte 32.
-                                count += item.TotalItemSize - 1;
+                                // Together with the loop increment this moves to the byte after
+                                // the item, so each differing item adds one entry.
+                                // Example: a difference at byte 8 in a 24-byte item at 0 resumes at
+                                // byte 24.
+                                count = item.Offset + item.TotalItemSize - 1 - offset;
                                 itemNos.Add(item.ItemNumber);
                             }
                         }
