@@ -75,6 +75,30 @@ public class MTGCComboBox : ComboBox
         set { base.SelectedItem = value; }
     }
 
+    private bool changedWhileDropped;
+
+    /// <summary>
+    /// A pick reaches the handlers once the list has closed: Mono's list changes the selection
+    /// while it is still dropped down, and the change is held until OnDropDownClosed.
+    /// </summary>
+    protected override void OnSelectedIndexChanged(EventArgs e)
+    {
+        changedWhileDropped = DroppedDown;
+        if (!changedWhileDropped)
+        {
+            base.OnSelectedIndexChanged(e);
+        }
+    }
+
+    protected override void OnDropDownClosed(EventArgs e)
+    {
+        base.OnDropDownClosed(e);
+        if (changedWhileDropped)
+        {
+            OnSelectedIndexChanged(e);
+        }
+    }
+
     protected override void OnDrawItem(DrawItemEventArgs e)
     {
         e.DrawBackground();

@@ -26,7 +26,10 @@ namespace NetCustomUI.Tests
             Assert.Equal("[UTC+05:30]", combo.Text);
             Assert.Equal(new[] { "05", "30" }, new[] { selector.m_HoursUTC, selector.m_MinsUTC });
 
+            // A mouse pick: the selection changes while the list is dropped down, then the list closes.
+            combo.DroppedDown = true;
             combo.SelectedIndex = combo.Items.Cast<MTGCComboBoxItem>().ToList().FindIndex(i => i.Col2.Contains("Eastern Time"));
+            combo.DroppedDown = false;
             Find<Button>(selector, "btnOk").PerformClick();
             Assert.False(selector.Visible);
             Assert.Equal("[UTC-05:00]", combo.Text);
