@@ -301,12 +301,14 @@ namespace CrystalDecisions.CrystalReports.Engine
         }
 
         /// <summary>The section's objects as lines of text, each at its line (Top) and column
-        /// (Left); then the tables of its subreports.</summary>
+        /// (Left); then the tables of its subreports. The section grows to hold its objects, to
+        /// the bottom of the lowest (a box's Bottom, another's Top + Height).</summary>
         private List<PageLine> FormatSection(Section section, DataRow row, int page, int pages)
         {
             var lines = new List<PageLine>();
             List<ReportObject> shown = section.ReportObjects.Items.Where(o => !o.ObjectFormat.EnableSuppress).ToList();
-            int count = shown.Where(o => !(o is SubreportObject)).Select(o => o.Top / LineTwips + 1).DefaultIfEmpty(0).Max();
+            int count = shown.Where(o => !(o is SubreportObject))
+                .Select(o => Math.Max(o.Top / LineTwips + 1, (((o as BoxObject)?.Bottom ?? o.Top + o.Height) + LineTwips - 1) / LineTwips)).DefaultIfEmpty(0).Max();
             count = Math.Max(count, section.Height / LineTwips);
             for (int line = 0; line < count; line++)
             {

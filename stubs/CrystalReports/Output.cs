@@ -145,6 +145,7 @@ namespace CrystalDecisions.CrystalReports.Engine
         public static void Print(List<List<PageLine>> pages, string name, int copies, int first, int last)
         {
             int page = first > 0 ? first - 1 : 0, end = last > 0 ? Math.Min(last, pages.Count) : pages.Count;
+            int widest = pages.SelectMany(p => p).Select(l => l.Text.Length).DefaultIfEmpty(0).Max();
             using (var document = new PrintDocument { DocumentName = name })
             using (var font = new Font(FontFamily.GenericMonospace, 9f))
             using (var bold = new Font(font, FontStyle.Bold))
@@ -152,7 +153,15 @@ namespace CrystalDecisions.CrystalReports.Engine
                 document.PrinterSettings.Copies = (short)Math.Max(1, copies);
                 document.PrintPage += (s, e) =>
                 {
-                    PagePainter.Paint(e.Graphics, pages[page], font, bold, e.MarginBounds.Left, e.MarginBounds.Top, -1);
+                    // Mono's printer graphics places text in points whatever its page unit, and lines
+                    // and images in the page unit: all is drawn in points (the margins are in
+                    // hundredths of an inch), scaled down where the widest line is wider than the
+                    // margins (as export fits it); Mono keeps the graphics from page to page.
+                    e.Graphics.PageUnit = GraphicsUnit.Point;
+                    e.Graphics.ResetTransform();
+                    float scale = Math.Min(1, e.MarginBounds.Width * 0.72f / (widest * PagePainter.CharWidth(e.Graphics, font)));
+                    e.Graphics.ScaleTransform(scale, scale);
+                    PagePainter.Paint(e.Graphics, pages[page], font, bold, e.MarginBounds.Left * 0.72f / scale, e.MarginBounds.Top * 0.72f / scale, -1);
                     e.HasMorePages = ++page < end;
                 };
                 document.Print();

@@ -37,7 +37,8 @@ namespace CrystalDecisions.Windows.Forms
             Controls.AddRange(new Control[] { pageView, new Splitter { Dock = DockStyle.Left, Visible = false }, toolbar, groupTree, toolPanel, statusBar });
         }
 
-        /// <summary>A ReportDocument: setting it formats and shows its first page.</summary>
+        /// <summary>A ReportDocument: setting it formats and shows its first page (formatted again
+        /// when the viewer is shown).</summary>
         public object ReportSource
         {
             get => reportSource;
@@ -61,8 +62,21 @@ namespace CrystalDecisions.Windows.Forms
 
         public void RefreshReport()
         {
-            pageView.SetPages((reportSource as ReportDocument)?.FormatPages() ?? new List<List<PageLine>>());
+            pageView.SetPages(FormatPages());
             statusBar.Panels[1].Text = "Total Page No.: " + pageView.GetLastPageNumber();
+        }
+
+        private List<List<PageLine>> FormatPages() => (reportSource as ReportDocument)?.FormatPages() ?? new List<List<PageLine>>();
+
+        /// <summary>Shown, the viewer formats the report again: as it stands then, with what was
+        /// changed in its objects after it was set as the source.</summary>
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            base.OnVisibleChanged(e);
+            if (Visible)
+            {
+                pageView.SetPages(FormatPages());
+            }
         }
 
         public void ShowFirstPage() => pageView.ShowPage(1);
