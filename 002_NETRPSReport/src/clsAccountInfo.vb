@@ -11,7 +11,10 @@ Imports BRATEZA.GlobalSettings
 ''' </summary>
 Public Class clsAccountInfo
     Public PanelGUID As String
-    Public AccountName As String
+    ''' <summary>
+    ''' "---" (no account, as for the system note) until GetAccountInfo loads a panel.
+    ''' </summary>
+    Public AccountName As String = "---"
     Public AccountNumber As String
     Public Address As String
     Public Contact As String

@@ -519,7 +519,7 @@ ErrorHandler:
         Dim lRetVal As Integer
         Dim lStartTime As Integer
         Dim msSQL As String
-        Dim sDataArray(,) As String
+        Dim sDataArray(-1, 2) As String
         Dim rs As DAO.Recordset
         Dim iRow As Short
         Dim db As DAO.Database
@@ -559,8 +559,7 @@ ErrorHandler:
             Err.Raise(vbObjectError + 6602)
         End If
 
-        ' With no rows the array is never dimensioned, and Nothing is stored under sDataKey.
-        ' Callers that read its bounds get an error in that case.
+        ' With no rows the empty array (no rows, upper bound -1) is stored under sDataKey.
         If rs.RecordCount > 0 Then
             'Get the number of records
             rs.MoveLast(0) 'fire off the movelast
@@ -2379,7 +2378,7 @@ ExitHandler:
         rsNotes = gcolReportData.Item(1)
 
         ' gcolReportData was just recreated, so item 1 is the note array. Its last cell is the
-        ' memo of the last row in query order. With no notes the stored value is Nothing, UBound
+        ' memo of the last row in query order. With no notes the array is empty, the index -1
         ' raises, and the handler reports the error instead of opening the window.
         sOccurrence = rsNotes(UBound(rsNotes, 1), UBound(rsNotes, 2))
         'set the report title
