@@ -45,13 +45,6 @@ ErrorHandler:
         Return Nothing
     End Function
 
-    ''' <summary>
-    ''' Print of frmPrint, which nothing opens (ReportsListDialog prints its checked reports itself).
-    ''' </summary>
-    Function PrintReports() As Long
-        Throw New NotImplementedException("PrintReports")
-    End Function
-
     ' -----------------------------------------------------------------------------
     ' -- sub :ExportReports
     ' Purpose : Export the Report (built by the caller) to the file and format chosen in frmFile
