@@ -42,6 +42,7 @@ Public Class PanelReportTests
     <Fact>
     Public Sub PanelReport_ListsTheMasterReportsAndShowsTheChosenOnePageByPage()
         Dim callback As New HostCallback
+        Dim jobs As Integer = Printed().Length
         Dim result As Object = RunPanelReport(PANEL, callback,
             Function() Loaded(),
             Function()
@@ -53,6 +54,7 @@ Public Class PanelReportTests
             End Function,
             Function()
                 Assert.Equal("Total Pages: 3", Status(1))
+                Click("BtnPrint")
                 Click("BtnNext")
                 Assert.Equal("Current Page No.: 2", Status(0))
                 Click("BtnLast")
@@ -95,7 +97,16 @@ Public Class PanelReportTests
                 Return True
             End Function)
         Assert.Equal(0, CInt(result))
-        Assert.Equal({"33 'Harbor Street Bakery - Account Setup & Info Reports' viewed", "33 'Harbor Street Bakery - Output Functions' viewed"}, callback.Calls)
+        Assert.Equal({"33 'Harbor Street Bakery - Account Setup & Info Reports' viewed", "33 'Harbor Street Bakery - Output Functions' viewed",
+                      "34 'Harbor Street Bakery - Output Functions' printed to Printer"}, callback.Calls)
+        ' The printed first page, a full one, holds every line of the page shown: it ends with its
+        ' last line and the footer.
+        Assert.True(PrintedCount(jobs + 1))
+        Dim printout As String = IO.File.ReadAllText(Printed().Last())
+        Dim page1 As String = printout.Substring(printout.IndexOf("%%Page: 1 1"), printout.IndexOf("%%Page: 2 2") - printout.IndexOf("%%Page: 1 1"))
+        ' The PostScript shows a line's characters as the strings (in parentheses) of its TJ array.
+        Dim pageText As String = String.Concat(Text.RegularExpressions.Regex.Matches(page1, "\(((?:\\.|[^\\)])*)\)").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value)).Replace(" ", "")
+        Assert.EndsWith("3 1 Activation No Entry No Entry No Entry Page 1 of 3".Replace(" ", ""), pageText)
     End Sub
 
     <Fact>
@@ -125,6 +136,33 @@ Public Class PanelReportTests
                 Assert.True(Showing("Secure Passcodes"))
                 Assert.True(Showing("Anna       ****"))
                 Assert.False(Showing("5678"))
+                Shown(Of Viewer)().Close()
+                Return True
+            End Function)
+        Assert.Equal(0, CInt(result))
+    End Sub
+
+    <Fact>
+    Public Sub PanelReport_OfAPanelWithoutZoneNotes_ShowsItsPoints()
+        ' A second panel of the type, with the first one's DAT and no notes.
+        Const BARE_PANEL As String = "A1B2C3D4-0000-4000-8000-000000000025"
+        Using con As New SqlClient.SqlConnection(BRATEZA.GlobalSettings.CGlobalSettings.GetServerDBConnectString()),
+              cmd As New SqlClient.SqlCommand("INSERT INTO Panel (GUID, paneltype, Name) VALUES (@p0, 25, 'Quay Lane Florist'); " &
+                                              "INSERT INTO DAT SELECT @p0, Data FROM DAT WHERE GUID = @p1;", con)
+            cmd.Parameters.AddWithValue("@p0", BARE_PANEL)
+            cmd.Parameters.AddWithValue("@p1", PANEL)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim result As Object = RunPanelReport(BARE_PANEL, New HostCallback,
+            Function() Loaded(),
+            Function()
+                Later(Sub() Reports().SelectedIndex = 1)
+                Return True
+            End Function,
+            Function()
+                Assert.True(Showing("Delay       2     45"))
+                Assert.False(Showing("Garage door contact replaced in May."))
                 Shown(Of Viewer)().Close()
                 Return True
             End Function)

@@ -113,4 +113,13 @@ Public Module ReportHost
     Public Function Printed() As String()
         Return IO.Directory.GetFiles(IO.Path.Combine(RunFolder, "printed")).OrderBy(Function(f) CInt(IO.Path.GetFileNameWithoutExtension(f))).ToArray()
     End Function
+
+    ''' <summary>Waits (up to 20 s) until the printer has written this many jobs, the last one whole.</summary>
+    Public Function PrintedCount(ByVal count As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(20)
+        Do While (Printed().Length < count OrElse Not IO.File.ReadAllText(Printed().Last()).Contains("%%EOF")) And Now < until
+            Threading.Thread.Sleep(200)
+        Loop
+        Return Printed().Length >= count
+    End Function
 End Module

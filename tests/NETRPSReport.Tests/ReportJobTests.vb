@@ -47,15 +47,6 @@ Public Class ReportJobTests
         Return True
     End Function
 
-    ''' <summary>Waits (up to 20 s) until the printer has written this many jobs.</summary>
-    Private Shared Function PrintedCount(ByVal count As Integer) As Boolean
-        Dim until As Date = Now.AddSeconds(20)
-        Do While Printed().Length < count And Now < until
-            Threading.Thread.Sleep(200)
-        Loop
-        Return Printed().Length >= count
-    End Function
-
     <Fact>
     Public Sub PanelReport_PrintsAndSavesTheShownReport()
         Dim jobs As Integer = Printed().Length
@@ -250,6 +241,7 @@ Public Class ReportJobTests
                 Dim window As NotesReportsForm = Shown(Of NotesReportsForm)()
                 If window Is Nothing OrElse Not window.Visible Then Return False
                 Assert.True(Showing(window, "All panels are to be tested each spring."))
+                Assert.True(Showing(window, "System Note Report"))
                 window.Close()
                 Return True
             End Function)
@@ -274,6 +266,7 @@ Public Class ReportJobTests
             Function()
                 Dim window As CompareReportCode = Shown(Of CompareReportCode)()
                 If window Is Nothing OrElse Not window.Visible Then Return False
+                Assert.True(Showing(window, window.Text))
                 Assert.True(Showing(window, "Panel 2.01"))
                 Assert.True(Showing(window, "File 2.03"))
                 Assert.True(Showing(window, "Exit Delay"))
