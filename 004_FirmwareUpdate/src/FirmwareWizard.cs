@@ -859,9 +859,8 @@ namespace FirmwareUpdate
             {
                 if (m_iSelGroupId == 31)
                 {
-                    // Major 3 passes only with minor 2: 3.02 and 4.00 pass, 3.01 and 3.05 do not.
-                    // Passing panels see files of their own description only from 3.02.00 onwards.
-                    if (m_vPanelFirmwareRevision.Major > 3 || (m_vPanelFirmwareRevision.Major == 3 && m_vPanelFirmwareRevision.Minor == 2))
+                    // Panels at 3.02 or later see files of their own description only from 3.02.00 onwards.
+                    if (m_vPanelFirmwareRevision.Major > 3 || (m_vPanelFirmwareRevision.Major == 3 && m_vPanelFirmwareRevision.Minor >= 2))
                     {
                         m_oDTFirmwareTable_Temp = CDatabaseManager.GetInstance().GetDataTable(TableType.FIRMWARE_TABLE, ConditionType.GROUP_ID, m_iSelGroupId);
                         string sPanelDescription = "B5512/B4512/B3512";
@@ -873,7 +872,7 @@ namespace FirmwareUpdate
                 }
                 else if (m_iSelGroupId == 26)
                 {
-                    if (m_vPanelFirmwareRevision.Major > 3 || (m_vPanelFirmwareRevision.Major == 3 && m_vPanelFirmwareRevision.Minor == 2))
+                    if (m_vPanelFirmwareRevision.Major > 3 || (m_vPanelFirmwareRevision.Major == 3 && m_vPanelFirmwareRevision.Minor >= 2))
                     {
                         //FW 3.2.0
                         m_oDTFirmwareTable_Temp = CDatabaseManager.GetInstance().GetDataTable(TableType.FIRMWARE_TABLE, ConditionType.GROUP_ID,m_iSelGroupId);
@@ -1315,26 +1314,25 @@ namespace FirmwareUpdate
                             {
                                 string strError = "";
                                 // Result[0], [1] and [2] flag AC fail, missing battery and low
-                                // battery. Each set flag replaces strError, so only the last one
-                                // found is listed. Next stays enabled, so the user may go on to
-                                // the area check anyway.
+                                // battery; each set flag is listed on its own line. Next stays
+                                // enabled, so the user may go on to the area check anyway.
                                 if (Result[0])
                                 {
-                                    strError = m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_27", "* AC Fail has been detected at the control panel.");
+                                    strError += m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_27", "* AC Fail has been detected at the control panel.") + System.Environment.NewLine;
                                 }
                                 if (Result[1])
                                 {
-                                    strError = m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_28", "* Control panel is detecting a missing battery.");
+                                    strError += m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_28", "* Control panel is detecting a missing battery.") + System.Environment.NewLine;
                                 }
                                 if (Result[2])
                                 {
-                                    strError = m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_29", "* Control panel is detecting a low battery.");
+                                    strError += m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_29", "* Control panel is detecting a low battery.") + System.Environment.NewLine;
                                 }
                                 if (strError != "")
                                 {
                                     SetMsgBoardControl();
                                     m_oMsgBoardComponent.lblMessage.Text = m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_30", "RPS recommends that the following control panel conditions be resolved before proceeding with the Firmware Update.");
-                                    m_oMsgBoardComponent.lblDetails.Text = strError + System.Environment.NewLine + System.Environment.NewLine + m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_31", "If you choose to proceed and both AC and the battery are missing, the control panel will become inoperable. If the control panel becomes inoperable, you must use a programming key to restore the control panel operation.");
+                                    m_oMsgBoardComponent.lblDetails.Text = strError + System.Environment.NewLine + m_oResourceManger.GetResourceString("R5M_FIRMWARE_UPDATE_31", "If you choose to proceed and both AC and the battery are missing, the control panel will become inoperable. If the control panel becomes inoperable, you must use a programming key to restore the control panel operation.");
                                     string sImageLocation = CGlobalSettings.GetResourcesFolder() + "\\info.png";
                                     m_oMsgBoardComponent.pbresultIcon.Image = Image.FromFile(sImageLocation);
                                     btnRetest.Visible = true;

@@ -37,13 +37,13 @@ namespace FirmwareUpdate.Tests
         }
 
         [Fact]
-        public void AcFailWarnsAnArmedAreaStopsUntilRetestAndAuthorisationIsAwaited()
+        public void AcFailAndMissingBatteryWarnAnArmedAreaStopsUntilRetestAndAuthorisationIsAwaited()
         {
             Data.Firmware(24, "2.03.012", "US1B");
-            Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "AcFail=true", "Armed=true", "AuthRefusals=1" }, w =>
+            Wizard.Run(Guid.NewGuid().ToString(), new[] { "PanelType=76", "AcFail=true", "MissingBattery=true", "Armed=true", "AuthRefusals=1" }, w =>
             {
                 w.Next(() => w.Page is MsgBoard, "power warning");
-                Assert.Contains("AC Fail", w.Details);
+                Assert.Contains("* AC Fail has been detected at the control panel." + Environment.NewLine + "* Control panel is detecting a missing battery.", w.Details);
                 Assert.True(w.Form.btnNext.Enabled && w.Retest.Visible);
                 w.Next(() => w.Logged("area status") && w.Page is MsgBoard, "armed area");
                 Assert.Contains("armed", w.Details);
