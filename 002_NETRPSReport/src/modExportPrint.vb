@@ -98,10 +98,7 @@ ErrorHandler:
                                                 "' " & ReportText(1003)
 
             Case ExportFormats.efHTML
-                ' HTML is written with ExportToDisk to the name exactly as given, so the extension
-                ' handling above does not apply to it.
-                Dim sHTMLFile As String = frmSaveFile.lstFileName.Path & "\" & sFileName
-                masterReport.ExportToDisk(ExportFormatType.HTML40, sHTMLFile)
+                masterReport.ExportToDisk(ExportFormatType.HTML40, oDestinationOptions.DiskFileName)
                 sDescription = "'" & gAcctInfo.AccountName & " - " & sMasterReportName & _
                                     "' " & ReportText(1006)
 

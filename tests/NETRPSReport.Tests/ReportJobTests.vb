@@ -101,6 +101,13 @@ Public Class ReportJobTests
             Function()
                 Dim dialog As ReportsListDialog = Shown(Of ReportsListDialog)()
                 If ShownNamed("frmFile") IsNot Nothing OrElse Not Named(dialog, "BtnSaveAs").Enabled Then Return False
+                Later(Sub() DirectCast(Named(dialog, "BtnSaveAs"), Button).PerformClick())
+                Return True
+            End Function,
+            Function() SaveAs("Harbor Street Bakery - Account Setup & Info Reports", 3, True),
+            Function()
+                Dim dialog As ReportsListDialog = Shown(Of ReportsListDialog)()
+                If ShownNamed("frmFile") IsNot Nothing OrElse Not Named(dialog, "BtnSaveAs").Enabled Then Return False
                 Assert.Equal("Ready", Named(dialog, "StatusBar").Text)
                 DirectCast(Named(dialog, "BtnPrint"), Button).PerformClick()
                 dialog.Close()
@@ -110,7 +117,11 @@ Public Class ReportJobTests
         Assert.Equal(0, CInt(result))
         Assert.True(PrintedCount(jobs + 2))
         Assert.StartsWith("%PDF-1.4", IO.File.ReadAllText(IO.Path.Combine(exports, "Harbor Street Bakery - Zone Points Reports.pdf")))
+        ' Apply To All saves every HTML report under the extension too.
+        Assert.True(IO.File.Exists(IO.Path.Combine(exports, "Harbor Street Bakery - Account Setup & Info Reports.htm")))
+        Assert.Contains("Harbor Street Bakery", IO.File.ReadAllText(IO.Path.Combine(exports, "Harbor Street Bakery - Zone Points Reports.htm")))
         Assert.Equal({"34 " & ACCOUNT & " exported to PDF", "34 'Harbor Street Bakery - Zone Points Reports' exported to PDF",
+                      "34 " & ACCOUNT & " exported to HTML", "34 'Harbor Street Bakery - Zone Points Reports' exported to HTML",
                       "34 " & ACCOUNT & " printed to Printer", "34 'Harbor Street Bakery - Zone Points Reports' printed to Printer"}, callback.Calls.Skip(1))
     End Sub
     ''' <summary>Chooses the file in the open file dialog (once it is shown).</summary>
