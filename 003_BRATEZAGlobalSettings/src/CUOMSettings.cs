@@ -159,7 +159,7 @@ namespace BRATEZA.GlobalSettings
         /// </summary>
         public static string ReadInUOMRegistry(string sKey)
         {
-            RegistryKey UOMRegKey = Registry.LocalMachine.OpenSubKey(UOM_REGISTRY_KEY, true);
+            RegistryKey UOMRegKey = Registry.LocalMachine.OpenSubKey(UOM_REGISTRY_KEY);
             if (UOMRegKey != null)
             {
                 return (string)UOMRegKey.GetValue(sKey);
@@ -175,7 +175,7 @@ namespace BRATEZA.GlobalSettings
         {
             RegistryKey UOMRegKey;
             object tempObj = null;
-            UOMRegKey = Registry.LocalMachine.OpenSubKey(UOM_REGISTRY_KEY, true);
+            UOMRegKey = Registry.LocalMachine.OpenSubKey(UOM_REGISTRY_KEY);
             if (UOMRegKey != null)
             {
                  tempObj = UOMRegKey.GetValue(sKey);
