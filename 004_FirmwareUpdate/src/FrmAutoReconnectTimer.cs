@@ -150,6 +150,7 @@ namespace FirmwareUpdate
             }
             catch (Exception)
             {
+                throw;
             }
             finally
             {
@@ -165,9 +166,11 @@ namespace FirmwareUpdate
             try
             {
                 DoConvert(PanelType);
+                e.Result = true;
             }
             catch (Exception)
             {
+                e.Result = false;
             }
         }
         void bw_RunWorkerCompleted(object sender, System.ComponentModel.RunWorkerCompletedEventArgs e)
@@ -175,7 +178,7 @@ namespace FirmwareUpdate
             // Marshals the reload onto the form's thread.
             this.Invoke(new MethodInvoker(() =>
             {
-                m_objCommUtil.ReloadAfterAutoUpgrdae(true);
+                m_objCommUtil.ReloadAfterAutoUpgrdae(Equals(e.Result, true));
             }));
         }
         /// <summary>
