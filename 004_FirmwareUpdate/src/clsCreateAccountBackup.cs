@@ -242,9 +242,10 @@ namespace FirmwareUpdate
             }
             catch (Exception oException)
             {
-                // Failures are reported and swallowed, so New carries on and inserts the account
-                // even when DAT data or the counter update is missing.
+                // Failures are reported and passed on, so New stops before inserting the account
+                // when DAT data or the counter update is missing.
                 CErrorLog.GetInstance().ShowMessage(oException);
+                throw;
             }
         }
 
@@ -484,7 +485,7 @@ namespace FirmwareUpdate
         }
 
         /// <summary>
-        /// Errors go to the caller; in CreateNewAccountData they end up reported and swallowed.
+        /// Errors go to the caller; in CreateNewAccountData they are reported and passed on.
         /// </summary>
         private void WriteDATFileInDatabase(string GUID, string data)
         {
@@ -504,9 +505,9 @@ namespace FirmwareUpdate
         //seperate the data retrieve out
         private Object GetAccountData(String oKey)
         {
-            // Loads an account with its type-specific extras, cellular rows and cloud IDs. Any
-            // exception is swallowed. The result is null if the record itself could not be read.
-            // Otherwise it is the record as far as it was filled before the failure.
+            // Loads an account with its type-specific extras, cellular rows and cloud IDs. The
+            // result is null if the record itself could not be read. A failure after the record
+            // was read is passed to the caller.
             Object oReturn = null;
             try
             {
@@ -585,7 +586,8 @@ namespace FirmwareUpdate
             }
             catch (Exception)
             {
-            
+                if (oReturn != null)
+                    throw;
             }
             return oReturn;
         }
