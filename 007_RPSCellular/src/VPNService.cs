@@ -100,7 +100,8 @@ namespace RPSCellular
                                 // ReadOuterXml hands the whole VPNConnection element, children
                                 // included, to ReadVPNSettings and moves the reader past its end
                                 // tag.
-                                ReadVPNSettings(xmlReader.ReadOuterXml());
+                                while (xmlReader.NodeType == XmlNodeType.Element && xmlReader.Name == VPNNode)
+                                    ReadVPNSettings(xmlReader.ReadOuterXml());
                                 break;
                         }//endswitch
                     }//endif

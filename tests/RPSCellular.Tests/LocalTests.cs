@@ -54,6 +54,9 @@ namespace RPSCellular.Tests
             Assert.DoesNotContain("secret", File.ReadAllText(vpn.ConfigPath));
             vpn.ModifyVPNData(Vpn("1", "Head office", "new secret"));
             Assert.Equal(new[] { "1|Head office|vpn.example.com|rpsvpn|new secret", "2|Depot|vpn.example.com|rpsvpn|second secret" }, Connections(vpn));
+            // A file written without whitespace between the connections holds the same two.
+            File.WriteAllText(vpn.ConfigPath, System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(vpn.ConfigPath), @">\s+<", "><"));
+            Assert.Equal(new[] { "1|Head office|vpn.example.com|rpsvpn|new secret", "2|Depot|vpn.example.com|rpsvpn|second secret" }, Connections(vpn));
             Assert.True(vpn.DeleteVPNData("1"));
             Assert.False(vpn.DeleteVPNData("1"));
             Assert.Equal(new[] { "2|Depot|vpn.example.com|rpsvpn|second secret" }, Connections(vpn));
