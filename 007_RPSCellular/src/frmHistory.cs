@@ -131,8 +131,9 @@ namespace RPSCellular
             catch (Exception)
             {
                 // Any failure discards the rows already read. The grid then gets a null data
-                // source and shows nothing, with no message.
+                // source and shows nothing, and the error is passed on to be reported.
                 lstHistory = null;
+                throw;
             }
             finally
             {
@@ -152,16 +153,18 @@ namespace RPSCellular
                 GetPanelHistoryData();
             }
             catch (Exception)
-            { }
+            { throw; }
         }
 
         /// <summary>
         /// Runs on the UI thread. lstHistory is null if the query failed, which leaves the grid
-        /// empty.
+        /// empty, and the error is shown.
         /// </summary>
         void bw_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
         {
             dgvPanelHistory.DataSource = lstHistory;
+            if (e.Error != null)
+                MessageBox.Show(this, e.Error.Message, this.Text, MessageBoxButtons.OK, MessageBoxIcon.Error);
         }
         /// <summary>
         /// Form Closing event to dispose the Work Instance
