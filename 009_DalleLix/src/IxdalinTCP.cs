@@ -93,6 +93,7 @@ namespace DalleLix
       }
       else
       {
+        m_socket = null;
         Console.WriteLine("Connection to {0}-{1} failed", m_ipAddress, m_localPort.ToString());
       }
       return m_tcpClient.Connected;
