@@ -201,6 +201,7 @@ namespace DalleLix
                 catch (AuthenticationException)
                 {
                     m_tcpClient.Close();
+                    m_sslStream = null;
                     return;
                 }
 
@@ -276,6 +277,8 @@ namespace DalleLix
         {
             int retValue = 0;
             bool isGoodPort = false;
+            string previousAddress = m_ipAddress;
+            int previousPort = m_localPort;
             m_localPort = 0;
 
             if (port != null && port.Length > 0)
@@ -287,9 +290,14 @@ namespace DalleLix
                 m_ipAddress = ipAddress;
                 m_ipVersion = ipVersion;
 
-                // Opens lazily with the current timeout.
-                if (m_tcpClient == null || !m_tcpClient.Connected)
+                // Opens lazily with the current timeout, and anew when the address or port changes.
+                if (m_tcpClient == null || !m_tcpClient.Connected ||
+                    ipAddress != previousAddress || m_localPort != previousPort)
+                {
+                    if (m_tcpClient != null)
+                        m_tcpClient.Close();
                     Open(ipAddress, m_localPort, m_timeOutMilliSeconds, false);
+                }
 
                 retValue = SendIPV4(dataIn, dataIn.Length, ipAddress, m_localPort);                
             }
@@ -341,6 +349,10 @@ namespace DalleLix
                 TimeSpan span = TimeSpan.FromMilliseconds(timeOutTime.Millisecond);
             }
             catch (SocketException)
+            {
+                isCompleted = false;
+            }
+            catch (System.IO.IOException)
             {
                 isCompleted = false;
             }

@@ -82,7 +82,7 @@ namespace DalleLix.Tests
             int sent;
             Assert.Null(Exchange(network, "127.0.0.1", Port("TLS"), new byte[] { 9 }, out sent));
             Assert.Equal(0, sent);
-            Assert.Contains(_status, s => s.StartsWith("Send exception:") && s.Contains("Authentication failed"));
+            Assert.DoesNotContain(_status, s => s.StartsWith("Send exception:"));
         }
 
         [Fact]
