@@ -63,14 +63,14 @@ namespace DalleLix
     {
       if (m_udpV4Client != null)
       {
-        m_udpV4Client.BeginReceive(new AsyncCallback(requestCallback), null);
+        m_udpV4Client.BeginReceive(new AsyncCallback(requestCallback), m_udpV4Client);
       }
 
       if (m_IPV6StackLoaded)
       {
         if (m_udpV6Client != null)
         {
-          m_udpV6Client.BeginReceive(new AsyncCallback(requestCallback), null);
+          m_udpV6Client.BeginReceive(new AsyncCallback(requestCallback), m_udpV6Client);
         }
       }
     }
@@ -82,7 +82,7 @@ namespace DalleLix
     private void requestCallback(IAsyncResult ar)
     {
       UdpClient recvBytes = null;
-      if (m_ipVersion == Network.IPVersion.IPV4)
+      if (ar.AsyncState == m_udpV4Client)
       {
         if (m_udpV4Client != null)
         {
@@ -105,7 +105,7 @@ namespace DalleLix
           this.m_receivedBytes = data;
           this.m_ipAddress = sender_ep.Address.ToString();
           this.m_remotePort = sender_ep.Port;
-          BubbleUP.Invoke("UDP Received " + this.m_receivedBytes.Length + " bytes from IP " + this.m_ipAddress);
+          BubbleUpStatus("UDP Received " + this.m_receivedBytes.Length + " bytes from IP " + this.m_ipAddress);
           if (OnReceive != null)
           {
             OnReceive.Invoke(this.m_ipAddress);
@@ -115,7 +115,7 @@ namespace DalleLix
           // after Close disposes the socket, ends the loop silently.
           if (recvBytes != null)
           {
-            recvBytes.BeginReceive(new AsyncCallback(requestCallback), null);
+            recvBytes.BeginReceive(new AsyncCallback(requestCallback), recvBytes);
           }
         }
       }
