@@ -546,7 +546,7 @@ namespace DalleLix
 
       public void Dispose()
       {
-        m_ixdalinProtocol = null;
+        Close();
       }
 
       #endregion
