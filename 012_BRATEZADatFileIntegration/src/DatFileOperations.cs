@@ -181,6 +181,9 @@ namespace BRATEZA.DatFileIntegration
                         cmd.Dispose();
                     }
                 }
+                rdr.Close();
+                con.Close();
+                cmd.Dispose();
                 filename = GetPath(sDatFileName);
             }
             catch (Exception ex)
@@ -225,6 +228,9 @@ namespace BRATEZA.DatFileIntegration
                         cmd.Dispose();
                     }
                 }
+                rdr.Close();
+                con.Close();
+                cmd.Dispose();
                 filename = GetPath(sDatFileName);
             }
             catch (Exception ex)
