@@ -140,6 +140,8 @@ namespace DalleLix
     {
       int sent = 0;
       bool parsed = false;
+      string previousAddress = m_ipAddress;
+      int previousPort = m_localPort;
       m_localPort = 0;
       if (port != null && port.Length > 0)
       {
@@ -151,8 +153,11 @@ namespace DalleLix
         byte[] encryptedData = (byte[])data;
         m_ipAddress = ipAddress;
         m_ipVersion = ipVersion;
-        if (m_tcpClient == null || !m_tcpClient.Connected)
+        if (m_tcpClient == null || !m_tcpClient.Connected ||
+            ipAddress != previousAddress || m_localPort != previousPort)
         {
+          if (m_tcpClient != null)
+            m_tcpClient.Close();
           Open(ipAddress, m_localPort, m_timeOutMilliSeconds, false);
         }
 

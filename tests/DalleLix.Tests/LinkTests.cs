@@ -103,6 +103,8 @@ namespace DalleLix.Tests
             silent.Start();
             Network network = Open(Network.Protocol.TCP, useSSL: false);
             int sent;
+            // The link is still up to the panel, whose reply must not stand for the silent port's.
+            Assert.NotNull(Exchange(network, "127.0.0.1", Port("TCP"), new byte[] { 6 }, out sent));
             Assert.Null(Exchange(network, "127.0.0.1", ((IPEndPoint)silent.LocalEndpoint).Port.ToString(), new byte[] { 7 }, out sent));
             Assert.Equal(1, sent);
             network.Close();
