@@ -86,12 +86,12 @@ namespace DalleLix
       try
       {
         // call the open
-        BubbleUP.Invoke("WS Open(" + WSUrl + ")");
+        BubbleUpStatus("WS Open(" + WSUrl + ")");
         _wsClient.Connect(WSUrl);
       }
       catch (IPWorksWSException)
       {
-        BubbleUP("failed to connect to: " + WSUrl);
+        BubbleUpStatus("failed to connect to: " + WSUrl);
       }
     }
 
@@ -169,7 +169,7 @@ namespace DalleLix
       if (wsclientDataInEventArgs.TextB != null && wsclientDataInEventArgs.TextB.Length > 0)
       {
         m_receivedBytes = wsclientDataInEventArgs.TextB;
-        BubbleUP.Invoke("WS Received " + wsclientDataInEventArgs.TextB.Length);
+        BubbleUpStatus("WS Received " + wsclientDataInEventArgs.TextB.Length);
         if (OnReceive != null)
         {
           // This link has no sender address to report, so listeners get an empty string.
