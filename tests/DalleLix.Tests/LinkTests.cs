@@ -82,7 +82,7 @@ namespace DalleLix.Tests
             int sent;
             Assert.Null(Exchange(network, "127.0.0.1", Port("TLS"), new byte[] { 9 }, out sent));
             Assert.Equal(0, sent);
-            Assert.Contains(_status, s => s.StartsWith("Send exception:") && s.Contains("Authentication failed"));
+            Assert.DoesNotContain(_status, s => s.StartsWith("Send exception:"));
         }
 
         [Fact]
@@ -103,6 +103,8 @@ namespace DalleLix.Tests
             silent.Start();
             Network network = Open(Network.Protocol.TCP, useSSL: false);
             int sent;
+            // The link is still up to the panel, whose reply must not stand for the silent port's.
+            Assert.NotNull(Exchange(network, "127.0.0.1", Port("TCP"), new byte[] { 6 }, out sent));
             Assert.Null(Exchange(network, "127.0.0.1", ((IPEndPoint)silent.LocalEndpoint).Port.ToString(), new byte[] { 7 }, out sent));
             Assert.Equal(1, sent);
             network.Close();
