@@ -202,7 +202,6 @@ namespace FirmwareUpdate
                     
 
                     // Updating CLottery data in database (FILEID.dat)
-                    int tempId = int.Parse(id);
                     emptyLotteryObject.FileID = emptyLotteryObject.FileID + 1;
                     CDatabaseManager.GetInstance().SetRecord(DataType.Settings, emptyLotteryObject);
                 }
@@ -281,28 +280,28 @@ namespace FirmwareUpdate
                 {
                     pnlAcctsData = CPnlAcctsData.Create();
                     // EZPRO AccountID should be 6 digits 000000
-                    if (((CAccountData)oObjectData).PanelType == 56 ||
-                        ((CAccountData)oObjectData).PanelType == 59)
+                    if (oAccountData.PanelType == 56 ||
+                        oAccountData.PanelType == 59)
                     {
                         if (oAccountData.Template == "")
                             oAccountData.AccountID = "000000";
                     }
-                    else if (((CAccountData)oObjectData).PanelType == 58 ||
-                        ((CAccountData)oObjectData).PanelType == 57)
+                    else if (oAccountData.PanelType == 58 ||
+                        oAccountData.PanelType == 57)
                     {
                         if (oAccountData.Template == "")
                             oAccountData.AccountID = "";
                     }
-                    else if (((CAccountData)oObjectData).PanelType == 75 ||
-                        ((CAccountData)oObjectData).PanelType == 74 ||
-                        ((CAccountData)oObjectData).PanelType == 76 ||
-                        ((CAccountData)oObjectData).PanelType == 77 ||  
-                        ((CAccountData)oObjectData).PanelType == 78 ||  
-                        ((CAccountData)oObjectData).PanelType == 72 ||
-                        ((CAccountData)oObjectData).PanelType == 73 ||
-                        ((CAccountData)oObjectData).PanelType == 80 ||
-                        ((CAccountData)oObjectData).PanelType == 79 ||
-                        ((CAccountData)oObjectData).PanelType == 81)
+                    else if (oAccountData.PanelType == 75 ||
+                        oAccountData.PanelType == 74 ||
+                        oAccountData.PanelType == 76 ||
+                        oAccountData.PanelType == 77 ||  
+                        oAccountData.PanelType == 78 ||  
+                        oAccountData.PanelType == 72 ||
+                        oAccountData.PanelType == 73 ||
+                        oAccountData.PanelType == 80 ||
+                        oAccountData.PanelType == 79 ||
+                        oAccountData.PanelType == 81)
                     {
                         if (oAccountData.Template == "")
                             oAccountData.AccountID = "0000,,00000000,DB42,141E";
@@ -317,29 +316,29 @@ namespace FirmwareUpdate
                 }
                 // Set even when an existing Areas record was found, so the row always carries this
                 // account's GUID.
-                pnlAcctsData.PanelGUID = ((CAccountData)oObjectData).GUID;
+                pnlAcctsData.PanelGUID = oAccountData.GUID;
 
                 // Inserted before the rows below, which all use the same GUID.
                 CDatabaseManager.GetInstance().InsertRecord(DataType.Accounts, oObjectData);
                 //add Cellulardata into Cellular table
 
-                if (((CAccountData)oObjectData).IsCellularSupport)
+                if (oAccountData.IsCellularSupport)
                 {
-                    if (((CAccountData)oObjectData).CellularData != null && ((CAccountData)oObjectData).CellularData.Count > 0)
+                    if (oAccountData.CellularData != null && oAccountData.CellularData.Count > 0)
                     {
-                        foreach (CCellularData cellData in ((CAccountData)oObjectData).CellularData)
+                        foreach (CCellularData cellData in oAccountData.CellularData)
                         {
-                            DataRow dr = cellData.GetPanelCellularData(((CAccountData)oObjectData).GUID);
+                            DataRow dr = cellData.GetPanelCellularData(oAccountData.GUID);
                             CDatabaseManager.GetInstance().InsertRecord(DataType.CellularData, dr);
                         }
                     }
 
                 }
                 //supporting Cloud Base Connection
-                if (((CAccountData)oObjectData).IsCloudBasedSupport)
+                if (oAccountData.IsCloudBasedSupport)
                 {
                    
-                    DataRow row = GetPanelCloudData((CAccountData)oObjectData);
+                    DataRow row = GetPanelCloudData(oAccountData);
                     CDatabaseManager.GetInstance().InsertRecord(DataType.PanelCloud, row);
                 }
 
@@ -381,7 +380,6 @@ namespace FirmwareUpdate
                 // empty catch covers a null ID.
                 try
                 {
-                    //BIT-1287 - Database related changes are added to updated ACCOUNTID
                     int nIndex = pnlAcctsData.AccountID.IndexOf(",");
                     if (nIndex >= 0)
                     {
@@ -391,52 +389,52 @@ namespace FirmwareUpdate
                 catch { }
                 CDatabaseManager.GetInstance().InsertRecord(DataType.Areas, pnlAcctsData);
 
-                if (((CAccountData)oObjectData).PanelType == 56)
+                if (oAccountData.PanelType == 56)
                 {
-                    ((CAccountData)oObjectData).UpdateEzInfo(oAccountData.GUID);
+                    oAccountData.UpdateEzInfo(oAccountData.GUID);
                 }
-                if (((CAccountData)oObjectData).PanelType == 59)
+                if (oAccountData.PanelType == 59)
                 {
-                    ((CAccountData)oObjectData).UpdateEzInfo_Net(oAccountData.GUID);
+                    oAccountData.UpdateEzInfo_Net(oAccountData.GUID);
                 }
-                if (((CAccountData)oObjectData).PanelType == 72 ||
-                    ((CAccountData)oObjectData).PanelType == 73)
+                if (oAccountData.PanelType == 72 ||
+                    oAccountData.PanelType == 73)
                 {
-                    ((CAccountData)oObjectData).UpdateGV4Step4Info(oAccountData.GUID);
+                    oAccountData.UpdateGV4Step4Info(oAccountData.GUID);
                 }
-                else if (((CAccountData)oObjectData).PanelType == 75 ||
-                    ((CAccountData)oObjectData).PanelType == 74 ||
-                    ((CAccountData)oObjectData).PanelType == 76)
+                else if (oAccountData.PanelType == 75 ||
+                    oAccountData.PanelType == 74 ||
+                    oAccountData.PanelType == 76)
                 {
-                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, ((CAccountData)oObjectData).PanelType);
-                    ((CAccountData)oObjectData).UpdateUS1BInfo(((CAccountData)oObjectData).GUID, ref dt);
+                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, oAccountData.PanelType);
+                    oAccountData.UpdateUS1BInfo(oAccountData.GUID, ref dt);
                 }
-                else if (((CAccountData)oObjectData).PanelType == 80 ||
-                 ((CAccountData)oObjectData).PanelType == 79 ||
-                 ((CAccountData)oObjectData).PanelType == 81)
+                else if (oAccountData.PanelType == 80 ||
+                 oAccountData.PanelType == 79 ||
+                 oAccountData.PanelType == 81)
                 {
-                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, ((CAccountData)oObjectData).PanelType);
-                    ((CAccountData)oObjectData).UpdateUS1B_V2Info(((CAccountData)oObjectData).GUID, ref dt);
+                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, oAccountData.PanelType);
+                    oAccountData.UpdateUS1B_V2Info(oAccountData.GUID, ref dt);
                 }
-                else if (((CAccountData)oObjectData).PanelType == 77 ||
-                   ((CAccountData)oObjectData).PanelType == 78)
+                else if (oAccountData.PanelType == 77 ||
+                   oAccountData.PanelType == 78)
                 {
-                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, ((CAccountData)oObjectData).PanelType);
-                    ((CAccountData)oObjectData).UpdateUS1AInfo(((CAccountData)oObjectData).GUID, ref dt);
+                    DataTable dt = CDatabaseManager.GetInstance().GetDataTable(TableType.NAV7, ConditionType.None, oAccountData.PanelType);
+                    oAccountData.UpdateUS1AInfo(oAccountData.GUID, ref dt);
                 }
 
                 // The backup path always sets a fresh WorkListGUID, so a backup always gets a
                 // mapping.
-                if (((CAccountData)oObjectData).WorkListGUID != "")
+                if (oAccountData.WorkListGUID != "")
                 {
                     CDatabaseManager.GetInstance().InsertRecord(DataType.WorklistAreaMapping, oObjectData);
                 }
 
                 // Called with true, so no existing note is looked up; empty notes take the delete
                 // branch.
-                WritePanelNotes((CAccountData)oObjectData, true);
+                WritePanelNotes(oAccountData, true);
 
-                sReturn = ((CAccountData)oObjectData).GUID;
+                sReturn = oAccountData.GUID;
             }
             catch (DirectoryNotFoundException oException)
             {
@@ -746,36 +744,36 @@ namespace FirmwareUpdate
                         RegistryKey oRegistryKeyUOM = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Ixdalin\\RPS\\UOM", false);
                         if (oRegistryKeyUOM != null)
                         {
-                            if (((CAccountData)backupdata).PanelType == 59)
+                            if (backupdata.PanelType == 59)
                             {
                                 actionmask = Int32.Parse(CUOMSettings.ReadInUOMRegistry("DefaultpanelsettingsEZ", "0"));
                             }
-                            else if (((CAccountData)backupdata).PanelType == 19)
+                            else if (backupdata.PanelType == 19)
                             {
                                 actionmask = Int32.Parse(CUOMSettings.ReadInUOMRegistry("Defaultpanelsettings", "0"));
                             }
 
-                            else if (((CAccountData)backupdata).PanelType == 69 ||
-                                ((CAccountData)backupdata).PanelType == 70 ||
-                                ((CAccountData)backupdata).PanelType == 71 ||
-                                ((CAccountData)backupdata).PanelType == 72 ||
-                                ((CAccountData)backupdata).PanelType == 73)
+                            else if (backupdata.PanelType == 69 ||
+                                backupdata.PanelType == 70 ||
+                                backupdata.PanelType == 71 ||
+                                backupdata.PanelType == 72 ||
+                                backupdata.PanelType == 73)
                             {
                                 objUOM.UOMZoneOffset = Int32.Parse(CUOMSettings.ReadInUOMRegistry("PanelTimeAdjustmentGV4", "0"));
                                 actionmask = Int32.Parse(CUOMSettings.ReadInUOMRegistry("DefaultpanelsettingsGV4", "0"));
                             }
-                            else if (((CAccountData)backupdata).PanelType == 75 ||
-                                ((CAccountData)backupdata).PanelType == 74 ||
-                                ((CAccountData)backupdata).PanelType == 76 ||
-                                ((CAccountData)backupdata).PanelType == 80 ||
-                                ((CAccountData)backupdata).PanelType == 79 ||
-                                ((CAccountData)backupdata).PanelType == 81)
+                            else if (backupdata.PanelType == 75 ||
+                                backupdata.PanelType == 74 ||
+                                backupdata.PanelType == 76 ||
+                                backupdata.PanelType == 80 ||
+                                backupdata.PanelType == 79 ||
+                                backupdata.PanelType == 81)
                             {
                                 objUOM.UOMZoneOffset = Int32.Parse(CUOMSettings.ReadInUOMRegistry("PanelTimeAdjustmentUS1B", "0"));
                                 actionmask = Int32.Parse(CUOMSettings.ReadInUOMRegistry("DefaultpanelsettingsUS1B", "0"));
                             }
-                            else if (((CAccountData)backupdata).PanelType == 77 ||
-                                ((CAccountData)backupdata).PanelType == 78)
+                            else if (backupdata.PanelType == 77 ||
+                                backupdata.PanelType == 78)
                             {
                                 // These types take no zone offset from the registry.
                                 objUOM.UOMZoneOffset = 0;
@@ -790,7 +788,6 @@ namespace FirmwareUpdate
                     // non-empty Template makes New copy that panel's DAT rows and type and keep
                     // the account ID.
                     backup=backupdata.Clone();
-                     CLottery backupObj = CLottery.Create();
                      
                      backupdata.WorkListGUID = CUtility.GetGUID();
                      // Adds or advances the "_back" suffix, or swaps the name for a GUID when it
