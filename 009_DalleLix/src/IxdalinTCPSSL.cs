@@ -56,7 +56,6 @@ namespace DalleLix
         /// </summary>
         private void LoadCertificates()
         {
-            String dir = AppDomain.CurrentDomain.BaseDirectory;
             m_Thumbprints = new List<string>();
             m_Thumbprints.Add("EE1C3DD90AAE7DAA3C83672C5F7D1E18F2C4BA3F");
         }
@@ -338,15 +337,11 @@ namespace DalleLix
 
             try
             {
-                DateTime timeOutTime = DateTime.Now;
                 bytesRead = m_sslStream.Read(localBuffer, 0, localBuffer.Length);
                 if (bytesRead > 0)
                 {
                     isCompleted = true;
                 }
-
-                DateTime timeEndTime = DateTime.Now;
-                TimeSpan span = TimeSpan.FromMilliseconds(timeOutTime.Millisecond);
             }
             catch (SocketException)
             {

@@ -81,27 +81,27 @@ namespace DalleLix
     /// </summary>
     private void requestCallback(IAsyncResult ar)
     {
-      UdpClient recvBytes = null;
+      UdpClient receivingClient = null;
       if (ar.AsyncState == m_udpV4Client)
       {
         if (m_udpV4Client != null)
         {
-          recvBytes = m_udpV4Client;
+          receivingClient = m_udpV4Client;
         }
       }
       else
       {
         if (m_IPV6StackLoaded && m_udpV6Client != null)
         {
-          recvBytes = m_udpV6Client;
+          receivingClient = m_udpV6Client;
         }
       }
       try
       {
         IPEndPoint sender_ep = new IPEndPoint(IPAddress.Any, 0);
-        if (recvBytes != null)
+        if (receivingClient != null)
         {
-          var data = recvBytes.EndReceive(ar, ref sender_ep);
+          var data = receivingClient.EndReceive(ar, ref sender_ep);
           this.m_receivedBytes = data;
           this.m_ipAddress = sender_ep.Address.ToString();
           this.m_remotePort = sender_ep.Port;
@@ -113,9 +113,9 @@ namespace DalleLix
 
           // Receiving is re-armed only after a successful EndReceive. Any exception, such as one
           // after Close disposes the socket, ends the loop silently.
-          if (recvBytes != null)
+          if (receivingClient != null)
           {
-            recvBytes.BeginReceive(new AsyncCallback(requestCallback), recvBytes);
+            receivingClient.BeginReceive(new AsyncCallback(requestCallback), receivingClient);
           }
         }
       }
