@@ -71,8 +71,8 @@ namespace DalleLix
     }
 
     /// <summary>
-    /// Returns the connection state. Failures are written to the console, not thrown. m_socket is
-    /// assigned only once connected.
+    /// Returns the connection state. Failures are written to the console, not thrown. m_socket holds
+    /// the client's socket only while connected.
     /// </summary>
     public bool Connect()
     {
