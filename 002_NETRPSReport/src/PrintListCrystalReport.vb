@@ -310,7 +310,6 @@ Public Class PrintListCrystalReport
         ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim i, j As Integer
-        Dim subreport As SubreportObject
 
         Dim iFile As FileStream
         Dim br As BinaryReader

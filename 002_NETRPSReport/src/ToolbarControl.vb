@@ -148,7 +148,6 @@ Public Class ToolbarControl
     End Sub
 
     Private Sub LoadToolBarButtons()
-        Dim idx As Short
         Try
 
             'with toolstrip

@@ -2275,7 +2275,7 @@ ExitHandler:
     ''' </summary>
     Function DisplayListReport(ByRef objGrid As Object, ByRef sTitle As String) As Integer
         Try
-            Dim i, j, iR, iC As Short
+            Dim i, j, iR As Short
             Dim osgrid As Object = objGrid
             Dim s(,) As String
             Dim vData As Object = osgrid.TextMatrix
