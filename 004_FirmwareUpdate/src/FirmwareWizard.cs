@@ -415,7 +415,7 @@ namespace FirmwareUpdate
                             else
                             {
                                 CFirmwareData oRec = CFirmwareData.Create();
-                                oRec = (CFirmwareData)CDatabaseManager.GetInstance().GetRecord(DataType.FIRMWARE_KEY, (object)m_sSelGUID);
+                                oRec = (CFirmwareData)CDatabaseManager.GetInstance().GetRecord(DataType.FIRMWARE_KEY, m_sSelGUID);
                                 var oDecrypt = new CCrypt();
                                 oRec.data = oDecrypt.DecryptString(oRec.data);
                                 // Index 0 of the split holds the header tags the module checks
@@ -514,7 +514,7 @@ namespace FirmwareUpdate
                     try
                     {
                         CFirmwareData oRec = CFirmwareData.Create();
-                        oRec = (CFirmwareData)CDatabaseManager.GetInstance().GetRecord(DataType.FIRMWARE_KEY, (object)m_sSelGUID);
+                        oRec = (CFirmwareData)CDatabaseManager.GetInstance().GetRecord(DataType.FIRMWARE_KEY, m_sSelGUID);
                         var oDecrypt = new CCrypt();
                         oRec.data = oDecrypt.DecryptString(oRec.data);
                         // The decrypted record is split at the application component end marker.
@@ -1265,7 +1265,7 @@ namespace FirmwareUpdate
             // Version is a string column, so this sort compares text, not version numbers.
             myDataView.Sort = "Version DESC";
             //To bind the firmware table to the grid
-            m_oFileSelectionBoxComponent.dgFirmwareFiles.SetDataBinding((object)myDataView, "");
+            m_oFileSelectionBoxComponent.dgFirmwareFiles.SetDataBinding(myDataView, "");
             m_oFileSelectionBoxComponent.dgFirmwareFiles.SetLastColumnMaxSize(true);
         }
         #endregion
@@ -1488,7 +1488,7 @@ namespace FirmwareUpdate
                                             // Progress is the offset over the rounded-up length.
                                             // For example, after 2 of 5 packets it is 450 / 1125 =
                                             // 40%.
-                                            double dPercentage = ((double)m_iImageOffset / (double)m_dImageLength);
+                                            double dPercentage = ((double)m_iImageOffset / m_dImageLength);
                                             m_oWorker.ReportProgress((int)Math.Round(dPercentage * 100));
                                         }
                                     }

@@ -183,7 +183,7 @@ namespace FirmwareUpdate
 
                     // Getting default DAT data from Database (DEFAULT_PIFDATA.dat)
                     CDefaultDat oDefaultDat = CDefaultDat.Create();
-                    oDefaultDat.PanelTypeID = (int)oAccountData.PanelType;
+                    oDefaultDat.PanelTypeID = oAccountData.PanelType;
                     oDefaultDat.PIFDataFile = sPIFDataName;
                     // When no default exists the account gets no DAT row, but still a new GUID and
                     // counter step.

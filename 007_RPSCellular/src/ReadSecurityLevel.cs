@@ -168,7 +168,7 @@ namespace RPSCellular
             uint iCardValue;
             if (UInt32.TryParse(strValue, out iCardValue))
             {
-                byte[] b = BitConverter.GetBytes((UInt32)iCardValue);
+                byte[] b = BitConverter.GetBytes(iCardValue);
                 byte[] bytValue = new byte[b.Length];
                 bytValue[0] = b[3];
                 bytValue[1] = b[2];

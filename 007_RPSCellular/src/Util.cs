@@ -26,7 +26,7 @@ namespace RPSCellular
             for (int i = 0; i < (hex.Length >> 1); ++i)
             {
                 string strTemp = hex.Substring(i * 2, 2);
-                arr[i] = (byte)(byte.Parse(strTemp, System.Globalization.NumberStyles.HexNumber));
+                arr[i] = byte.Parse(strTemp, System.Globalization.NumberStyles.HexNumber);
             }
 
             return arr;

@@ -129,11 +129,11 @@ namespace Net_CustomUI
         /// </summary>
         private DateTime GetAdjustedDate(int year, TimeZoneInfo.SystemTime date)
         {
-            if ((int)date.Month == 0)
+            if (date.Month == 0)
             {
                 return DateTime.MinValue;
             }
-            DateTime begin = new DateTime(year, (int)date.Month, 1, (int)date.Hour, (int)date.Minute, (int)date.Second, (int)date.Milliseconds);
+            DateTime begin = new DateTime(year, date.Month, 1, date.Hour, date.Minute, date.Second, date.Milliseconds);
             DayOfWeek dow = (DayOfWeek)date.DayOfWeek;
             begin = begin.AddDays((begin.DayOfWeek <= dow) ? ((double)(dow - begin.DayOfWeek)) : ((double)((7 - (int)begin.DayOfWeek) + (int)dow)));
             for (int i = 1; i < date.Day; i++)

@@ -235,7 +235,7 @@ namespace Ixdalin.CertMakerComponent.CustomControl.ViewModel
             get
             {
                 int count = SupportUtilities.CountTrue(IsNetworkConnectionSupported, IsCloudConnectionSupported, IsWylessConnectionSupported);
-                return count.ToString((IFormatProvider)CultureInfo.InvariantCulture);
+                return count.ToString(CultureInfo.InvariantCulture);
             }
         }
 
@@ -244,7 +244,7 @@ namespace Ixdalin.CertMakerComponent.CustomControl.ViewModel
             get
             {
                 int count = SupportUtilities.CountTrue(IsNetworkConnectionReady, IsCloudConnectionReady, IsWylessConnectionReady);
-                return count.ToString((IFormatProvider)CultureInfo.InvariantCulture);
+                return count.ToString(CultureInfo.InvariantCulture);
             }
         }
 
@@ -253,7 +253,7 @@ namespace Ixdalin.CertMakerComponent.CustomControl.ViewModel
             get
             {
                 int count = SupportUtilities.CountTrue(IsNetworkConnectionEnabled, IsCloudConnectionEnabled, IsWylessConnectionEnabled);
-                return count.ToString((IFormatProvider)CultureInfo.InvariantCulture);
+                return count.ToString(CultureInfo.InvariantCulture);
             }
         }
 
