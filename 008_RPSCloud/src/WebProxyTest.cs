@@ -19,9 +19,9 @@ namespace RPSCloud
 			{
 				HttpWebRequest request = WebRequest.Create(testUrl) as HttpWebRequest;
 				request.Timeout = 30000;
-				// DefaultWebProxy is process-wide, so this test changes the proxy for every later
-				// WebRequest in the application.
-				WebRequest.DefaultWebProxy = new WebProxy();
+				// The proxy is set on this request only, so other WebRequests in the application
+				// keep their own proxy.
+				request.Proxy = new WebProxy();
 				request.Credentials = new NetworkCredential();
 				if (useProxy)
 				{
@@ -39,9 +39,8 @@ namespace RPSCloud
 						proxy.Credentials = new NetworkCredential(proxyUser, proxyPassword, proxyDomain);
 						request.Credentials = proxy.Credentials;
 					}
-					WebRequest.DefaultWebProxy = proxy;
+					request.Proxy = proxy;
 				}
-				request.Proxy = WebRequest.DefaultWebProxy;
 				using (HttpWebResponse response = request.GetResponse() as HttpWebResponse)
 				{
 					if (response.StatusCode != HttpStatusCode.OK)

@@ -69,8 +69,11 @@ namespace RPSCloud.Tests
         [Fact]
         public void ProxyTestPassesWithTheProxyCredentials()
         {
+            IWebProxy systemProxy = WebRequest.DefaultWebProxy;
             Assert.Equal(WebProxyTest.ProxyConnectionStatus.OK,
                 Cloud().TestProxyConnection(true, "127.0.0.1", Env("RPS_PROXY_PORT"), false, Env("RPS_PROXY_USER"), Env("RPS_PROXY_PASSWORD"), ""));
+            // The test's proxy is its own request's: the application's other requests keep theirs.
+            Assert.Same(systemProxy, WebRequest.DefaultWebProxy);
         }
 
         [Fact]
