@@ -70,7 +70,7 @@ Public Class CompareGridForm
             bm = DataGridCompareResults.BindingContext(DataGridCompareResults.DataSource, DataGridCompareResults.DataMember)
 
             'with the binding manager, loop through the matching datatable rows
-            For iRow = 1 To nRows
+            For iRow = 1 To nRows - 1
                 bm.Position = iRow - 1
                 rows = bm.Current.Row
                 ' Width is rebuilt on every row, ending at 100 per column, for example 500 for 5
