@@ -81,7 +81,7 @@ Public Class CompareReportCode
     Private Sub CompareReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim j As Integer
         Dim TitleTextObject As TextObject
-        For j = 1 To CompReport.ReportDefinition.Sections.Item("Section2").ReportObjects.Count - 1
+        For j = 1 To CompReport.ReportDefinition.Sections.Item("Section2").ReportObjects.Count
             If (CompReport.ReportDefinition.Sections.Item("Section2").ReportObjects.Item(j - 1).Kind = ReportObjectKind.TextObject) Then
                 TitleTextObject = CType(CompReport.ReportDefinition.Sections.Item("Section2").ReportObjects(j - 1), TextObject)
 
@@ -194,6 +194,7 @@ Public Class CompareReportCode
         gotoPageObj = New GOTOPage
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
     End Sub
 
     Private Sub CallGOTO(ByVal pagenum As Integer)
