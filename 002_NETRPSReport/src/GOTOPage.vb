@@ -52,7 +52,7 @@ Public Class GOTOPage
     Private Sub txtPageNum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPageNum.TextChanged
         Dim ch() As Char = Me.txtPageNum.Text.ToCharArray
         For Each c As Char In ch
-            If Not Char.IsNumber(c) Then
+            If c < "0"c OrElse c > "9"c Then
                 Me.txtPageNum.Text = String.Empty
                 Exit For
             Else
