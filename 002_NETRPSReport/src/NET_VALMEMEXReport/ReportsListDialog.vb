@@ -96,9 +96,9 @@ Public Class ReportsListDialog
         oDestinationOptions = New DiskFileDestinationOptions()
 
         ' Only the last four characters are compared, so "report.pdf" with ".pdf" is kept and
-        ' "report" becomes "report.pdf". A name shorter than four characters throws
-        ' ArgumentOutOfRangeException.
-        If sFileName.Substring(sFileName.Length - 4, 4) = sFileExtension Then
+        ' "report" becomes "report.pdf". A name shorter than four characters gets the extension
+        ' added.
+        If sFileName.Length >= 4 AndAlso sFileName.Substring(sFileName.Length - 4, 4) = sFileExtension Then
             oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName
         Else
             oDestinationOptions.DiskFileName = frmSaveFile.lstFileName.Path & "\" & sFileName & sFileExtension
@@ -160,7 +160,7 @@ Public Class ReportsListDialog
         Dim iReportCount As Integer = 0
         Dim iDetailReportCount As Integer
 
-        ' Any failure while building is caught here and reported only through the return value.
+        ' Any failure while building is caught here, marked in the return value and raised again.
         Try
 
             For iSectionCount As Integer = 0 To masterReport.ReportDefinition.Sections.Count - 1
@@ -255,6 +255,7 @@ Public Class ReportsListDialog
             Next
         Catch ex As Exception
             iReportCount = -1
+            Throw
         End Try
         ' BuildMainReport starts as 0 here, so this stores 0 = iReportCount as an Integer: -1 when
         ' the build succeeded (iReportCount still 0) and 0 when an exception was caught.
@@ -272,7 +273,7 @@ Public Class ReportsListDialog
         ' An empty or missing path makes the FileStream constructor throw, and the dialog fails to
         ' load.
         filepath = ReadFromRegistry("VALMEMEX", "Setup", "LogoPath", "")
-        FileStream = New FileStream(filepath, FileMode.Open)
+        FileStream = New FileStream(filepath, FileMode.Open, FileAccess.Read)
         BinaryReader = New System.IO.BinaryReader(FileStream)
 
         LogoRow = LogoTable.NewLogoTableRow
