@@ -59,9 +59,13 @@ Public Class NotesReportsForm
         Dim fs As FileStream
         Dim br As System.IO.BinaryReader
         logopath = ReadFromRegistry("RPS", "Setup", "LogoPath", strpath)
-
-        fs = New FileStream(logopath, FileMode.Open)
-        br = New System.IO.BinaryReader(fs)
+        fs = Nothing
+        br = Nothing
+        Try
+        If logopath <> "" Then
+            fs = New FileStream(logopath, FileMode.Open, FileAccess.Read, FileShare.Read)
+            br = New System.IO.BinaryReader(fs)
+        End If
         noteRow = noteTable.NewNotes_ReportRow
         noteRow.Item("NoteText") = NotesText
         noteRow.Item("NoteType") = NotesReportText
@@ -74,7 +78,7 @@ Public Class NotesReportsForm
         noteRow.Item("PanelType") = gAcctInfo.PanelTypeName
         ' The whole logo file is read in one call; its length is cast to Integer, so a file longer
         ' than Integer.MaxValue bytes throws OverflowException.
-        noteRow.Item("Logo") = br.ReadBytes(CInt(br.BaseStream.Length))
+        If br IsNot Nothing Then noteRow.Item("Logo") = br.ReadBytes(CInt(br.BaseStream.Length))
         noteTable.AddNotes_ReportRow(noteRow)
         NotesReport.SetDataSource(noteTable)
         CrystalNotesReport.ReportSource = NotesReport
@@ -89,8 +93,8 @@ Public Class NotesReportsForm
         totalpages = x
         SetNotesReportFieldNames()
         ' The logo bytes are already copied into the row, so the file can be closed here.
-        fs.Close()
-        br.Close()
+        If fs IsNot Nothing Then fs.Close()
+        If br IsNot Nothing Then br.Close()
         CrystalNotesReport.RefreshReport()
         Dim sts As StatusBar
         Dim stspanel As StatusBarPanel
@@ -99,6 +103,10 @@ Public Class NotesReportsForm
         sts = CrystalNotesReport.Controls.Item(4)
         stspanel = sts.Panels.Item(1)
         stspanel.Text = ReportText(586) & x.ToString
+        Finally
+            If br IsNot Nothing Then br.Close()
+            If fs IsNot Nothing Then fs.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Only Section2 text objects are relabelled. Object names are matched against the
@@ -228,6 +236,7 @@ Public Class NotesReportsForm
             ' Image.FromFile throws on a file that is not a readable image. That happens before
             ' the path is saved and outside the Try, so such a file never reaches the registry.
             img = System.Drawing.Image.FromFile(dlg.FileName)
+            img.Dispose()
             ' The path is saved before the reload below. If reading then fails, the registry keeps
             ' the new path and the table stays empty.
             WriteToRegistry("RPS", "Setup", "LogoPath", dlg.FileName)
@@ -236,9 +245,9 @@ Public Class NotesReportsForm
             ' rebuild. The fields set below must match those set in CrystalReportViewer1_Load.
             noteTable.Clear()
             NotesReport.SetDataSource(noteTable)
+            Dim fs As FileStream = Nothing
+            Dim br As System.IO.BinaryReader = Nothing
             Try
-                Dim fs As FileStream
-                Dim br As System.IO.BinaryReader
                 ' Opened read-only with read sharing so that another reader of the logo file does
                 ' not block it.
                 fs = New FileStream(strpath, FileMode.Open, FileAccess.Read, FileShare.Read)
@@ -264,6 +273,9 @@ Public Class NotesReportsForm
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+            Finally
+                If br IsNot Nothing Then br.Close()
+                If fs IsNot Nothing Then fs.Close()
             End Try
 
 
