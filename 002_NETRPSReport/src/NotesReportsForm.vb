@@ -235,6 +235,7 @@ Public Class NotesReportsForm
         gotoPageObj = New GOTOPage
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
     End Sub
     Private Sub CallGOTO(ByVal pagenum As Integer)
         ' Pages past the end snap to the last one. For example, with totalpages = 3, a request for
@@ -252,6 +253,7 @@ Public Class NotesReportsForm
         customZoomObj = New Zoom
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
 
     End Sub
 
@@ -260,6 +262,7 @@ Public Class NotesReportsForm
         AddHandler searchtextObj.OnSearch, AddressOf CallSearch
 
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
     End Sub
 
     Private Sub CallSearch(ByVal str As String)
@@ -313,6 +316,7 @@ Public Class NotesReportsForm
             ' Loads the file as an image before anything is saved. A file that is not a readable
             ' image throws here, outside the Try, and the registry keeps the old path.
             Dim bmp As Image = Drawing.Image.FromFile(imgFile.FileName)
+            bmp.Dispose()
             ' Same key that Load reads, so the next report opened also gets this logo.
             WriteToRegistry("RPS", "Setup", "LogoPath", imgFile.FileName)
             sImagePath = imgFile.FileName
@@ -445,6 +449,7 @@ ErrLabel:
         objEditAccountInformation = New EditAccountInformation
         AddHandler objEditAccountInformation.OnEditAccountInformation, AddressOf CallEditAccountInformation
         objEditAccountInformation.ShowDialog()
+        objEditAccountInformation.Dispose()
 
     End Sub
 
