@@ -241,15 +241,15 @@ Partial Public Class PrintListCrystalReport
 			sStringParam1 = "'" & ReportTitle & "' " & ReportText(1001) & " Printer"
 			
 			
-			' A non-zero return from the log callback raises an error that the Catch absorbs.
-			' Neither a print failure nor a logging failure reaches the user.
+			' A non-zero return from the log callback raises an error that the Catch reports.
+			' Both a print failure and a logging failure are shown to the user.
 			lRetVal = goClientCallback.CallBack(CShort(34), "", sStringParam1, "", "", "")
 			If lRetVal Then
 				Err.Raise(-2147214801, , )
 			End If
 			
 		Catch myerr
-			
+			MsgBox(myerr.Message.ToString)
 		End Try
 	End Sub
 	
@@ -492,10 +492,12 @@ Partial Public Class PrintListCrystalReport
 		End With
 		Dim fs As System.IO.FileStream
 		Dim Data As System.IO.BinaryReader
+		Try
 		If OFile.ShowDialog = DialogResult.OK Then
 					' Loading the file as an Image first means a file that is not an image throws
 					' here, before the registry path or the logo table is touched.
 					Dim image1 As Image = Image.FromFile(OFile.FileName)
+					image1.Dispose()
 					' The path is saved so the next Load reads the same logo.
 					WriteToRegistry("RPS", "Setup", "LogoPath", OFile.FileName)
 					LogoFileName = OFile.FileName
@@ -513,6 +515,9 @@ Partial Public Class PrintListCrystalReport
 					Data.Close()
 					CrystalReportViewer1.RefreshReport()
 				End If
+		Catch ex As Exception
+			MsgBox(ex.Message.ToString)
+		End Try
 	End Sub
 
 End Class
