@@ -301,7 +301,8 @@ Public Class PrintListCrystalReport
             End If
 
         Catch excep As Exception
-
+            ToolbarNotesReport.Enabled = True
+            MsgBox(excep.Message.ToString)
         End Try
     End Sub
 
@@ -330,7 +331,7 @@ Public Class PrintListCrystalReport
                 ' If the registry path is empty or the file is missing, no logo row is added and
                 ' the report shows no logo.
                 If File.Exists(filename) Then
-                    iFile = New FileStream(filename, FileMode.Open)
+                    iFile = New FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.Read)
                     br = New BinaryReader(iFile)
 
                     LogoRow = LogoTable.NewLogoTableRow()
@@ -583,7 +584,13 @@ Public Class PrintListCrystalReport
         If fdlg.ShowDialog() = DialogResult.OK Then
             ' Loading the file as an Image first makes a non-image file throw before the registry
             ' path and the logo table are changed.
-            Dim MyImage As Image = System.Drawing.Image.FromFile(fdlg.FileName)
+            Try
+                Dim MyImage As Image = System.Drawing.Image.FromFile(fdlg.FileName)
+                MyImage.Dispose()
+            Catch ex As Exception
+                MsgBox(ex.Message.ToString)
+                Exit Sub
+            End Try
             WriteToRegistry("RPS", "Setup", "LogoPath", fdlg.FileName)
             fname = fdlg.FileName
 
@@ -592,17 +599,20 @@ Public Class PrintListCrystalReport
             Dim iFile As New FileStream(fname, FileMode.Open, FileAccess.Read, FileShare.Read)
             Dim br As New BinaryReader(iFile)
 
-            LogoRow = LogoTable.NewLogoTableRow()
-            LogoRow.Item("Name") = "Logo"
-            LogoRow.Item("Image") = br.ReadBytes(br.BaseStream.Length)
-            LogoTable.AddLogoTableRow(LogoRow)
+            Try
+                LogoRow = LogoTable.NewLogoTableRow()
+                LogoRow.Item("Name") = "Logo"
+                LogoRow.Item("Image") = br.ReadBytes(br.BaseStream.Length)
+                LogoTable.AddLogoTableRow(LogoRow)
 
-            ' The report is rebound and the viewer refreshed so the new logo appears without
-            ' reopening the form.
-            Listreport.SetDataSource(LogoTable)
-            CrystalReportViewer1.ReportSource = Listreport
-            iFile.Close()
-            br.Close()
+                ' The report is rebound and the viewer refreshed so the new logo appears without
+                ' reopening the form.
+                Listreport.SetDataSource(LogoTable)
+                CrystalReportViewer1.ReportSource = Listreport
+            Finally
+                iFile.Close()
+                br.Close()
+            End Try
             CrystalReportViewer1.RefreshReport()
 
         End If
