@@ -17,6 +17,10 @@ Partial Public Class ToolbarControl
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        Call LoadContextMenuValues()
+        Call GetIconsForToolbar()
+        Call LoadToolBarButtons()
+        Me.ToolStrip1.Refresh()
     End Sub
     Public Sub New(ByVal ShowMultipleReportButton As Boolean)
         MyBase.New()
@@ -28,9 +32,8 @@ Partial Public Class ToolbarControl
         Call LoadContextMenuValues()
         Call GetIconsForToolbar()
         Call LoadToolBarButtons()
-        ' This runs only here, after InitializeComponent. The parameterless constructor builds no
-        ' icons, buttons or zoom items, so the strip stays empty and every button field stays
-        ' Nothing.
+        ' This runs after InitializeComponent. The parameterless constructor builds the same
+        ' icons, buttons and zoom items.
         If ShowMultipleReportButton = False Then
             ' The button is taken off the strip after the full set is added, so the other items
             ' keep their order; removing an item the strip does not hold is ignored.
@@ -88,6 +91,7 @@ Partial Public Class ToolbarControl
         tplargearr(8) = CType(resmng.GetObject("Next"), System.Drawing.Image)
         tplargearr(9) = CType(resmng.GetObject("Last"), System.Drawing.Image)
         tplargearr(10) = CType(resmng.GetObject("Goto"), System.Drawing.Image)
+        resmng.ReleaseAllResources()
         imgarr = tplargearr
 
         ' Images go in array order, so position n in the image list holds tplargearr(n).
