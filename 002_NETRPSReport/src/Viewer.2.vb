@@ -161,10 +161,10 @@ Partial Public Class Viewer
                     Err.Raise(vbObjectError + 6703)
                 End If
             End If
-        Catch
+        Catch ex As Exception
             ' Every failure in this handler, including a nonzero logging result, ends here and
-            ' runs the whole handler again with the same selection.
-            LBoxParam_SelectedIndexChanged(Me, Nothing)
+            ' is shown to the user.
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
@@ -358,6 +358,7 @@ Partial Public Class Viewer
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         PEG.Destroy()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub BtnMultipleReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMultipleReports.Click
@@ -437,12 +438,12 @@ Partial Public Class Viewer
                                                            logHashStr, _
                                                            gAcctInfo.PanelGUID, _
                                                            gAcctInfo.AccountName)
-            ' A nonzero result raises, but the empty Catch discards it, as it does any printing
-            ' error, so the user sees nothing.
+            ' A nonzero result raises, and the Catch shows it, as it does any printing error.
             If result <> 0 Then
                 Err.Raise(vbObjectError + 6703)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
@@ -458,6 +459,7 @@ Partial Public Class Viewer
             ' Loading the file as an image first means a file that cannot be read as an image
             ' throws here, before the registry path is replaced.
             logo = Image.FromFile(openDlg.FileName)
+            logo.Dispose()
             WriteToRegistry("RPS", "Setup", "LogoPath", openDlg.FileName)
             'Reattach logo to report
             AttachLogotoReport()
