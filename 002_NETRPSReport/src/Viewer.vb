@@ -392,6 +392,7 @@ Public Class Viewer
         dlg.Title = ReportText(585)
         If dlg.ShowDialog = DialogResult.OK Then
             tmpImage = System.Drawing.Image.FromFile(dlg.FileName)
+            tmpImage.Dispose()
             ' The path must be saved before AttachLogotoReport, because that routine reads the
             ' logo path back from the registry. Image.FromFile runs first, so a file that is not a
             ' loadable image throws before the path is stored.
@@ -415,6 +416,7 @@ Public Class Viewer
         gotoPageObj = New GOTOPage()
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
     End Sub
 
 #End Region
@@ -425,6 +427,7 @@ Public Class Viewer
         customZoomObj = New Zoom()
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
     End Sub
 
 #End Region
@@ -435,6 +438,7 @@ Public Class Viewer
         searchtextObj = New SearchText()
         AddHandler searchtextObj.OnSearch, New SearchText.SearchHandler(AddressOf CallSearch)
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
     End Sub
 
 #End Region
@@ -640,6 +644,7 @@ ErrorTrap:
         ' mode.
         gDisplayAccountInfo = True
         objEditAccountInformation.ShowDialog()
+        objEditAccountInformation.Dispose()
     End Sub
 
     Private Sub CallEditAccountInformation(ByVal refresh As Boolean)
