@@ -18,6 +18,7 @@ Imports System.Runtime.InteropServices
     ' Callback temporary storage
     Private mPanelID As Short ' temporary storage for panel ID
     Private msPanelGUID As String ' Temporary storage for panel GUID
+    Private Shared mnInstanceCount As Integer ' number of live reporter instances
 
     ''' <summary>
     ''' Keeps the caller's object in the module-level goClientCallback until Shutdown releases it.
@@ -88,6 +89,7 @@ ErrHandler:
     ''' still returns normally.
     ''' </summary>
     Public Sub New()
+        System.Threading.Interlocked.Increment(mnInstanceCount)
         Class_Initialize_Renamed()
     End Sub
 
@@ -120,11 +122,11 @@ ErrHandler:
 
     End Sub
     ''' <summary>
-    ''' Finalisation runs Shutdown, which releases the module-level gErrObj, gDbObj, PEG and
-    ''' goClientCallback.
+    ''' Finalisation of the last live instance runs Shutdown, which releases the module-level
+    ''' gErrObj, gDbObj, PEG and goClientCallback.
     ''' </summary>
     Protected Overrides Sub Finalize()
-        Class_Terminate_Renamed()
+        If System.Threading.Interlocked.Decrement(mnInstanceCount) = 0 Then Class_Terminate_Renamed()
         MyBase.Finalize()
     End Sub
 
@@ -280,6 +282,7 @@ ErrHandler:
 
 ExitHere:
         On Error Resume Next
+        frmViewer.Dispose()
         Exit Function
 
 ErrHandler:

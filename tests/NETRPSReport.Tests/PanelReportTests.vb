@@ -35,6 +35,10 @@ Public Class PanelReportTests
         Return Shown(Of Viewer)() IsNot Nothing AndAlso ReportViewer().Visible
     End Function
 
+    Private Shared Sub SecondReporter()
+        CreateObject("clsReporter_NET.clsReporter")
+    End Sub
+
     Private Shared Function Showing(ByVal text As String) As Boolean
         Return ReportHost.Showing(Shown(Of Viewer)(), text)
     End Function
@@ -154,6 +158,10 @@ Public Class PanelReportTests
             con.Open()
             cmd.ExecuteNonQuery()
         End Using
+        ' The host's reporter of another panel is released, and finalized, before this one runs.
+        SecondReporter()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Dim result As Object = RunPanelReport(BARE_PANEL, New HostCallback,
             Function() Loaded(),
             Function()

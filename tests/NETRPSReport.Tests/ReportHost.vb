@@ -5,7 +5,7 @@ Imports CrystalDecisions.Windows.Forms
 ' windows while they are shown, one step a tick (a step returns False to be tried again at the
 ' next tick); the settings and data are the run's (scripts/setup.d).
 Public Module ReportHost
-    ''' <summary>The host's one reporter (a finalized reporter releases the report's shared objects).</summary>
+    ''' <summary>The host's reporter (the last reporter finalized releases the report's shared objects).</summary>
     Public ReadOnly reporter As Object = CreateObject("clsReporter_NET.clsReporter")
 
     ''' <summary>The run's folder (beside the registry), where the printer writes its jobs (printed/).</summary>
