@@ -92,7 +92,7 @@ Public Class CompareGridForm
             Dim prow As System.Data.DataRow
             ' Rows are read through the binding manager, so they follow the grid view's order. The
             ' headers come from the table itself.
-            For i = 1 To rowcount
+            For i = 1 To rowcount - 1
                 objBindingManager.Position = i - 1
                 prow = objBindingManager.Current.Row
                 ' Width is reset for each row, so it ends as 100 times the column count, for
