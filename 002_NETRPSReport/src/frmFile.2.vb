@@ -121,6 +121,9 @@ Friend Class frmFile
 				If bPathOK = True Then
 					'Cleanup before leaving this form
 					mlModalResult = System.Windows.Forms.DialogResult.OK
+					msFileName = txtFileName.Text
+					ApplyToAll = (ckbApplyAll.CheckState = CheckState.Checked)
+					FileDir = lstDir.Path
 					lstFileName.Pattern = "*.*"
 					' Saved again so the Closed handler restores the cursor the caller had.
 					mlMousePointer = System.Windows.Forms.Cursor.Current
@@ -172,10 +175,10 @@ Friend Class frmFile
 					lstFileName.Pattern = "*.*"
 				Case modGlobals.ExportFormats.eHTML3
 					FileExtension = ".HTM"
-					lstFileName.Pattern = "*.html"
+					lstFileName.Pattern = "*.htm"
 				Case modGlobals.ExportFormats.eHTML4
 					FileExtension = ".HTM"
-					lstFileName.Pattern = "*.html"
+					lstFileName.Pattern = "*.htm"
 			End Select
 			
 			
@@ -243,6 +246,7 @@ Friend Class frmFile
 			
 			'Set up the default format as Crystal
 			Microsoft.VisualBasic.Compatibility.VB6.SetItemData(cboFormat, modGlobals.ExportFormats.eCrystalSeparateValue, modGlobals.ExportFormats.eCrystalSeparateValue)
+			cboFormat.SelectedIndex = modGlobals.ExportFormats.eCrystalSeparateValue
 			FileFormat = modGlobals.ExportFormats.eCrystalSeparateValue
 			
 			'Set up the displayed filename so that it follows the report
@@ -253,9 +257,9 @@ Friend Class frmFile
 			' Set up the default filename to be the report name with the appropriate extension
 			Name = modGlobals.gsCurrentReportFilename & FileExtension
 			' Text from the character before the first "(" is cut and ".btf" appended, so "Sales
-			' (Q1).BTF" gives "Sales.btf". The -2 assumes a space before the bracket.
+			' (Q1).BTF" gives "Sales.btf". Trailing spaces before the bracket are trimmed.
 			If InStr(Name, "(") Then
-				Name = Microsoft.VisualBasic.Left(Name, InStr(Name, "(") - 2) & ".btf"
+				Name = RTrim(Microsoft.VisualBasic.Left(Name, InStr(Name, "(") - 1)) & ".btf"
 			End If
 			txtFileName.Text = Name
 			
