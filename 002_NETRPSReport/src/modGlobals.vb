@@ -872,6 +872,7 @@ Public Module modGlobals
         Dim sSQL As String
         Dim rc As Integer
         Dim bReadOnly As Boolean
+        Dim lErr As Integer
 
         bReadOnly = False
 
@@ -905,17 +906,22 @@ Public Module modGlobals
             gAcctInfo.DefaultCustomText3 = gAcctInfo.CustomText3
         End If
 ExitRtn:
+        On Error Resume Next
+        If Not rcd Is Nothing Then rcd.Close()
+        If Not db Is Nothing Then db.Close()
         On Error GoTo 0
         ' This point is reached both on success and from ErrRtn. The handler is cleared first, so
-        ' this raise goes to the caller rather than back into ErrRtn. While rc is zero, errors
-        ' trapped by ErrRtn end the routine without reaching the caller.
+        ' this raise goes to the caller rather than back into ErrRtn, with the number of the step
+        ' that failed. While rc is zero, errors trapped by ErrRtn end the routine without reaching
+        ' the caller.
         If rc Then
-            Err.Raise(ERR_CREATEDYNAWISE)
+            Err.Raise(lErr)
         End If
         On Error Resume Next
         Exit Sub
 
 ErrRtn:
+        lErr = Err.Number
         Resume ExitRtn
     End Sub
 
