@@ -295,13 +295,14 @@ ErrHandler:
             ' is never logged.
             CrystalReportCompareViewer.PrintReport()
             sLogText = "'" & gAcctInfo.Title & "' " & ReportText(1001) & " Printer"
-            ' A nonzero callback result raises an error, and the empty Catch drops it along with
-            ' any other exception.
+            ' A nonzero callback result raises an error, and the Catch shows it, as it does any
+            ' other exception.
             lRet = goClientCallback.CallBack(34S, String.Empty, sLogText, gAcctInfo.PanelGUID, gAcctInfo.AccountName)
             If lRet <> 0 Then
                 Err.Raise(vbObjectError + 6703)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -682,7 +682,7 @@ ResumePoint:
 
     ''' <summary>
     ''' Prints, then reports the print to the host through the client callback. Errors from either
-    ''' step end in the empty Catch, so no message is shown.
+    ''' step end in the Catch, which shows them.
     ''' </summary>
     Private Sub PrintReport()
         Dim PrintErr As Long
@@ -703,7 +703,7 @@ ResumePoint:
                 Err.Raise(vbObjectError + 6703)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

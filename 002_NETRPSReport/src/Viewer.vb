@@ -1004,12 +1004,12 @@ On_Resume:
                                                            logHashStr, _
                                                            gAcctInfo.PanelGUID, _
                                                            gAcctInfo.AccountName)
-            ' A nonzero result raises, but the empty Catch discards it, as it does any printing
-            ' error, so the user sees nothing.
+            ' A nonzero result raises, and the Catch shows it, as it does any printing error.
             If result <> 0 Then
                 Err.Raise(vbObjectError + 6703)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
