@@ -178,6 +178,7 @@ Public Class CompareReportCode
         gotoPageObj = New GOTOPage
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
 
     End Sub
     'To show the requested page of the report
@@ -197,6 +198,7 @@ Public Class CompareReportCode
         customZoomObj = New Zoom
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
 
     End Sub
     ' To show the Search Dialog
@@ -205,6 +207,7 @@ Public Class CompareReportCode
         searchtextObj = New SearchText
         AddHandler searchtextObj.OnSearch, AddressOf CallSearch
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
 
     End Sub
     'To show the find text in the report 

@@ -173,6 +173,7 @@ Public Class PrintListCrystalReport
         m_gotoPage = New GOTOPage
         AddHandler m_gotoPage.OnGoto, AddressOf CallGOTO
         m_gotoPage.ShowDialog()
+        m_gotoPage.Dispose()
     End Sub
 
     ''' <summary>
@@ -194,12 +195,14 @@ Public Class PrintListCrystalReport
         m_customZoom = New Zoom
         AddHandler m_customZoom.OnZoom, AddressOf CallZoom
         m_customZoom.ShowDialog()
+        m_customZoom.Dispose()
     End Sub
 
     Private Sub SearchText()
         m_searchtext = New SearchText
         AddHandler m_searchtext.OnSearch, AddressOf CallSearch
         m_searchtext.ShowDialog()
+        m_searchtext.Dispose()
     End Sub
 
     Private Sub CallSearch(ByVal str As String)
@@ -773,6 +776,7 @@ ErrorHandler:
         AddHandler objEditAccountInformation.OnEditAccountInformation, AddressOf Me.CallEditAccountInformation
 
         objEditAccountInformation.ShowDialog()
+        objEditAccountInformation.Dispose()
 
     End Function
     ''' <summary>

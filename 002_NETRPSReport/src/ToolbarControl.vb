@@ -322,6 +322,7 @@ Public Class ToolbarControl
         customZoomObj = New Zoom
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
 
     End Sub
 
