@@ -138,6 +138,7 @@ Public Class ToolbarControl
         collectionOfImages(btnLast) = CType(rm.GetObject("Last"), System.Drawing.Image)
         collectionOfImages(btnGoto) = CType(rm.GetObject("Goto"), System.Drawing.Image)
         collectionOfImages(btnCustomize) = CType(rm.GetObject("Customize"), System.Drawing.Image)
+        rm.ReleaseAllResources()
 
         ' Images are added in index order 0 to 11, so image list position i matches constant i.
         For i = 0 To collectionOfImages.GetUpperBound(0)
