@@ -296,6 +296,7 @@ Public Class Viewer
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         PEG.Destroy()
+        MyBase.OnClosed(e)
     End Sub
 
 #End Region
