@@ -335,7 +335,7 @@ ErrSectionHandler:
         filepath = ReadFromRegistry("RPS", "Setup", "LogoPath", "")
         ' Only an existing logo file is read, as in the other report windows.
         If System.IO.File.Exists(filepath) Then
-        Dim logo As New System.IO.FileStream(filepath, System.IO.FileMode.Open)
+        Dim logo As New System.IO.FileStream(filepath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim br As New System.IO.BinaryReader(logo)
 
         ' The logo is stored as a single row, with the account address in Name and the whole
