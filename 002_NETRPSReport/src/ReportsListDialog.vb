@@ -305,6 +305,7 @@ ErrorHandler:
             End With
         Catch ex As Exception
             bError = -1
+            Throw
         End Try
 
         BuildMainReport = (BuildMainReport = bError)
