@@ -313,10 +313,15 @@ Public Class NotesReportsForm
         imgFile.Title = ReportText(585)
 
         If imgFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' Loads the file as an image before anything is saved. A file that is not a readable
-            ' image throws here, outside the Try, and the registry keeps the old path.
-            Dim bmp As Image = Drawing.Image.FromFile(imgFile.FileName)
-            bmp.Dispose()
+            ' Loads the file as an image before anything is saved. For a file that is not a
+            ' readable image the error is shown, and the registry keeps the old path.
+            Try
+                Dim bmp As Image = Drawing.Image.FromFile(imgFile.FileName)
+                bmp.Dispose()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Exit Sub
+            End Try
             ' Same key that Load reads, so the next report opened also gets this logo.
             WriteToRegistry("RPS", "Setup", "LogoPath", imgFile.FileName)
             sImagePath = imgFile.FileName

@@ -392,11 +392,16 @@ Public Class Viewer
         dlg.Filter = ReportText(584)
         dlg.Title = ReportText(585)
         If dlg.ShowDialog = DialogResult.OK Then
-            tmpImage = System.Drawing.Image.FromFile(dlg.FileName)
-            tmpImage.Dispose()
+            Try
+                tmpImage = System.Drawing.Image.FromFile(dlg.FileName)
+                tmpImage.Dispose()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message.ToString)
+                Exit Sub
+            End Try
             ' The path must be saved before AttachLogotoReport, because that routine reads the
-            ' logo path back from the registry. Image.FromFile runs first, so a file that is not a
-            ' loadable image throws before the path is stored.
+            ' logo path back from the registry. Image.FromFile runs first, so for a file that is
+            ' not a loadable image the error is shown before the path is stored.
             WriteToRegistry("RPS", "Setup", "LogoPath", dlg.FileName)
             AttachLogotoReport()
             ' The current selection is replayed so the selected report is rebuilt with the new

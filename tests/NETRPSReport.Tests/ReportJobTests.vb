@@ -160,8 +160,8 @@ Public Class ReportJobTests
             End Function,
             Function() ChooseFile(notImage),
             Function()
-                ' Image.FromFile throws: the file is not stored.
-                If ShownNamed("DialogForm") IsNot Nothing Then Return False
+                ' Image.FromFile throws: the error is shown and the file is not stored.
+                If Message() Is Nothing Then Return False
                 Assert.Null(Setting("LogoPath"))
                 Later(Sub() ClickTool(Shown(Of Viewer)(), "BtnChangeLogo"))
                 Return True
