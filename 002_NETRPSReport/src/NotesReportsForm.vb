@@ -329,9 +329,9 @@ Public Class NotesReportsForm
             ' AddNotes_ReportRow would give the report two rows.
             noteTable.Clear()
             NotesReport.SetDataSource(noteTable)
+            Dim mystream As System.IO.FileStream = Nothing
+            Dim mybinaryreader As System.IO.BinaryReader = Nothing
             Try
-                Dim mystream As System.IO.FileStream
-                Dim mybinaryreader As System.IO.BinaryReader
                 mystream = New System.IO.FileStream(sImagePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 mybinaryreader = New System.IO.BinaryReader(mystream)
                 ' Same columns as in Load. Any column added there must be added here too, or it
@@ -352,11 +352,12 @@ Public Class NotesReportsForm
                 CrystalNotesReport.ReportSource = NotesReport
                 ' Labels are reapplied after rebinding, the same order Load uses.
                 SetNotesReportFieldNames()
-                mystream.Close()
-                mybinaryreader.Close()
                 CrystalNotesReport.RefreshReport()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+            Finally
+                If mystream IsNot Nothing Then mystream.Close()
+                If mybinaryreader IsNot Nothing Then mybinaryreader.Close()
             End Try
         End If
 
