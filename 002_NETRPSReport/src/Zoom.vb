@@ -73,7 +73,7 @@ Public Class Zoom
         Dim arr As Char() = txtBoxZoom.Text.ToCharArray 'Convert the string to an array of characters
 
         For Each c As Char In arr 'Loop through each characters in the string array
-            If Char.IsNumber(c) Then 'If it's a number
+            If c >= "0"c AndAlso c <= "9"c Then 'If it's a number
                 arr = CType(New [String](arr) & c, Char())
                 'Adds that value to the end of the string array
             Else 'If it's not
