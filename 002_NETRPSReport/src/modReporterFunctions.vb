@@ -2293,6 +2293,7 @@ ExitHandler:
             End If
             Dim report As New PrintListCrystalReport(s, sTitle)
             report.ShowDialog()
+            report.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message.ToString)
         End Try
@@ -2332,6 +2333,7 @@ ExitHandler:
                 Dim report As New CompareReportCode(s)
                 report.Text = sTitle
                 report.ShowDialog()
+                report.Dispose()
             End If
 
         Catch ex As Exception
@@ -2402,6 +2404,7 @@ ExitHandler:
         gAcctInfo.Title = sReportHeader
         report.Text = sReportHeader
         report.ShowDialog()
+        report.Dispose()
 
 ExitHandler:
         On Error Resume Next
