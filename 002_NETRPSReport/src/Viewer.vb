@@ -309,6 +309,7 @@ Public Class Viewer
         Try
             InitReportDialog()
             objListDialog.ShowDialog()
+            objListDialog.Dispose()
             objListDialog = Nothing
 
         Catch ex As Exception
@@ -481,6 +482,7 @@ ErrorTrap:
     Private Sub FormatMultipleReports()
         InitReportDialog()
         objListDialog.ShowDialog()
+        objListDialog.Dispose()
         objListDialog = Nothing
     End Sub
 
