@@ -178,6 +178,7 @@ Public Class CompareReportCode
         gotoPageObj = New GOTOPage
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
 
     End Sub
     'To show the requested page of the report
@@ -197,6 +198,7 @@ Public Class CompareReportCode
         customZoomObj = New Zoom
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
 
     End Sub
     ' To show the Search Dialog
@@ -205,6 +207,7 @@ Public Class CompareReportCode
         searchtextObj = New SearchText
         AddHandler searchtextObj.OnSearch, AddressOf CallSearch
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
 
     End Sub
     'To show the find text in the report 
@@ -295,13 +298,14 @@ ErrHandler:
             ' is never logged.
             CrystalReportCompareViewer.PrintReport()
             sLogText = "'" & gAcctInfo.Title & "' " & ReportText(1001) & " Printer"
-            ' A nonzero callback result raises an error, and the empty Catch drops it along with
-            ' any other exception.
+            ' A nonzero callback result raises an error, and the Catch shows it, as it does any
+            ' other exception.
             lRet = goClientCallback.CallBack(34S, String.Empty, sLogText, gAcctInfo.PanelGUID, gAcctInfo.AccountName)
             If lRet <> 0 Then
                 Err.Raise(vbObjectError + 6703)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -235,6 +235,7 @@ Public Class NotesReportsForm
         gotoPageObj = New GOTOPage
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
     End Sub
     Private Sub CallGOTO(ByVal pagenum As Integer)
         ' Pages past the end snap to the last one. For example, with totalpages = 3, a request for
@@ -252,6 +253,7 @@ Public Class NotesReportsForm
         customZoomObj = New Zoom
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
 
     End Sub
 
@@ -260,6 +262,7 @@ Public Class NotesReportsForm
         AddHandler searchtextObj.OnSearch, AddressOf CallSearch
 
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
     End Sub
 
     Private Sub CallSearch(ByVal str As String)
@@ -310,9 +313,15 @@ Public Class NotesReportsForm
         imgFile.Title = ReportText(585)
 
         If imgFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' Loads the file as an image before anything is saved. A file that is not a readable
-            ' image throws here, outside the Try, and the registry keeps the old path.
-            Dim bmp As Image = Drawing.Image.FromFile(imgFile.FileName)
+            ' Loads the file as an image before anything is saved. For a file that is not a
+            ' readable image the error is shown, and the registry keeps the old path.
+            Try
+                Dim bmp As Image = Drawing.Image.FromFile(imgFile.FileName)
+                bmp.Dispose()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Exit Sub
+            End Try
             ' Same key that Load reads, so the next report opened also gets this logo.
             WriteToRegistry("RPS", "Setup", "LogoPath", imgFile.FileName)
             sImagePath = imgFile.FileName
@@ -320,9 +329,9 @@ Public Class NotesReportsForm
             ' AddNotes_ReportRow would give the report two rows.
             noteTable.Clear()
             NotesReport.SetDataSource(noteTable)
+            Dim mystream As System.IO.FileStream = Nothing
+            Dim mybinaryreader As System.IO.BinaryReader = Nothing
             Try
-                Dim mystream As System.IO.FileStream
-                Dim mybinaryreader As System.IO.BinaryReader
                 mystream = New System.IO.FileStream(sImagePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 mybinaryreader = New System.IO.BinaryReader(mystream)
                 ' Same columns as in Load. Any column added there must be added here too, or it
@@ -343,11 +352,12 @@ Public Class NotesReportsForm
                 CrystalNotesReport.ReportSource = NotesReport
                 ' Labels are reapplied after rebinding, the same order Load uses.
                 SetNotesReportFieldNames()
-                mystream.Close()
-                mybinaryreader.Close()
                 CrystalNotesReport.RefreshReport()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+            Finally
+                If mystream IsNot Nothing Then mystream.Close()
+                If mybinaryreader IsNot Nothing Then mybinaryreader.Close()
             End Try
         End If
 
@@ -445,6 +455,7 @@ ErrLabel:
         objEditAccountInformation = New EditAccountInformation
         AddHandler objEditAccountInformation.OnEditAccountInformation, AddressOf CallEditAccountInformation
         objEditAccountInformation.ShowDialog()
+        objEditAccountInformation.Dispose()
 
     End Sub
 
@@ -677,7 +688,7 @@ ResumePoint:
 
     ''' <summary>
     ''' Prints, then reports the print to the host through the client callback. Errors from either
-    ''' step end in the empty Catch, so no message is shown.
+    ''' step end in the Catch, which shows them.
     ''' </summary>
     Private Sub PrintReport()
         Dim PrintErr As Long
@@ -698,7 +709,7 @@ ResumePoint:
                 Err.Raise(vbObjectError + 6703)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -296,6 +296,7 @@ Public Class Viewer
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         PEG.Destroy()
+        MyBase.OnClosed(e)
     End Sub
 
 #End Region
@@ -308,6 +309,7 @@ Public Class Viewer
         Try
             InitReportDialog()
             objListDialog.ShowDialog()
+            objListDialog.Dispose()
             objListDialog = Nothing
 
         Catch ex As Exception
@@ -391,10 +393,16 @@ Public Class Viewer
         dlg.Filter = ReportText(584)
         dlg.Title = ReportText(585)
         If dlg.ShowDialog = DialogResult.OK Then
-            tmpImage = System.Drawing.Image.FromFile(dlg.FileName)
+            Try
+                tmpImage = System.Drawing.Image.FromFile(dlg.FileName)
+                tmpImage.Dispose()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message.ToString)
+                Exit Sub
+            End Try
             ' The path must be saved before AttachLogotoReport, because that routine reads the
-            ' logo path back from the registry. Image.FromFile runs first, so a file that is not a
-            ' loadable image throws before the path is stored.
+            ' logo path back from the registry. Image.FromFile runs first, so for a file that is
+            ' not a loadable image the error is shown before the path is stored.
             WriteToRegistry("RPS", "Setup", "LogoPath", dlg.FileName)
             AttachLogotoReport()
             ' The current selection is replayed so the selected report is rebuilt with the new
@@ -415,6 +423,7 @@ Public Class Viewer
         gotoPageObj = New GOTOPage()
         AddHandler gotoPageObj.OnGoto, AddressOf CallGOTO
         gotoPageObj.ShowDialog()
+        gotoPageObj.Dispose()
     End Sub
 
 #End Region
@@ -425,6 +434,7 @@ Public Class Viewer
         customZoomObj = New Zoom()
         AddHandler customZoomObj.OnZoom, AddressOf CallZoom
         customZoomObj.ShowDialog()
+        customZoomObj.Dispose()
     End Sub
 
 #End Region
@@ -435,6 +445,7 @@ Public Class Viewer
         searchtextObj = New SearchText()
         AddHandler searchtextObj.OnSearch, New SearchText.SearchHandler(AddressOf CallSearch)
         searchtextObj.ShowDialog()
+        searchtextObj.Dispose()
     End Sub
 
 #End Region
@@ -471,6 +482,7 @@ ErrorTrap:
     Private Sub FormatMultipleReports()
         InitReportDialog()
         objListDialog.ShowDialog()
+        objListDialog.Dispose()
         objListDialog = Nothing
     End Sub
 
@@ -640,6 +652,7 @@ ErrorTrap:
         ' mode.
         gDisplayAccountInfo = True
         objEditAccountInformation.ShowDialog()
+        objEditAccountInformation.Dispose()
     End Sub
 
     Private Sub CallEditAccountInformation(ByVal refresh As Boolean)
@@ -999,12 +1012,12 @@ On_Resume:
                                                            logHashStr, _
                                                            gAcctInfo.PanelGUID, _
                                                            gAcctInfo.AccountName)
-            ' A nonzero result raises, but the empty Catch discards it, as it does any printing
-            ' error, so the user sees nothing.
+            ' A nonzero result raises, and the Catch shows it, as it does any printing error.
             If result <> 0 Then
                 Err.Raise(vbObjectError + 6703)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
