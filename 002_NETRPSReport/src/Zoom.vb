@@ -52,7 +52,6 @@ Public Class Zoom
     ''' </summary>
     Private Sub txtBoxZoom_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBoxZoom.KeyPress
 
-        'APOLLO-1371 change made on build 1.2-00244
         If Char.IsNumber(e.KeyChar) Then
             Return
         End If

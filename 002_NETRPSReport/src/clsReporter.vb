@@ -274,7 +274,7 @@ ErrHandler:
         ' The viewer opens only after the account details have loaded.
         If nReturn <> 0 Then Err.Raise(vbObjectError + 6003)
 
-        Dim frmViewer As New Viewer ' 3812 Viewer with Trouble Shoot Report included
+        Dim frmViewer As New Viewer ' Viewer with Trouble Shoot Report included
         With frmViewer
             ' This is modal: the function returns 0 only after the viewer window is closed.
             .ShowDialog()
