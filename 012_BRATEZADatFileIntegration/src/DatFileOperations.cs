@@ -83,13 +83,7 @@ namespace BRATEZA.DatFileIntegration
                 {
                     cmd.Dispose();
                 }
-                // The file is deleted on failure as well, so the caller never gets it back after
-                // this method runs.
-                if (File.Exists(sDatFileName))
-                {
-                    File.Delete(sDatFileName);
-                }
-
+                // The file stays on failure, so its content is not lost.
                 throw ex;
             }
         }
