@@ -69,18 +69,19 @@ namespace Net_CustomUI
                 }
 
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ex.Message.ToString();
+                throw;
             }
         }
 
         /// <summary>
-        /// Call only after OpenServerConnection has run; before that the connection field is null.
+        /// Does nothing while the connection field is null, as when OpenServerConnection could not
+        /// make the connection.
         /// </summary>
         public void CloseConnection()
         {
-            if (m_oSQLServerConnection.State == ConnectionState.Open)
+            if (m_oSQLServerConnection != null && m_oSQLServerConnection.State == ConnectionState.Open)
             {
                 m_oSQLServerConnection.Close();
             }
