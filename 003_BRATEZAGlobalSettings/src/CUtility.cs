@@ -620,7 +620,8 @@ namespace BRATEZA.GlobalSettings
                 }
                 else
                 {
-                    dtStartDT = curDate.AddDays(1).Add(tStartTime);
+                    // Example: now 03:00 gives start yesterday at 22:00 and stop today at 06:00.
+                    dtStartDT = curDate.AddDays(-1).Add(tStartTime);
                     dtStopDT = curDate.Add(tStopTime);
                 }
             }

@@ -111,7 +111,7 @@ namespace BRATEZAGlobalSettings.Tests
             CUtility.CalculateStartStop(friday.AddHours(23), ten, six, ref start, ref stop);
             Assert.Equal(new[] { friday.AddHours(22), friday.AddDays(1).AddHours(6) }, new[] { start, stop });
             CUtility.CalculateStartStop(friday.AddHours(3), ten, six, ref start, ref stop);
-            Assert.Equal(new[] { friday.AddDays(1).AddHours(22), friday.AddHours(6) }, new[] { start, stop });
+            Assert.Equal(new[] { friday.AddDays(-1).AddHours(22), friday.AddHours(6) }, new[] { start, stop });
             CUtility.CalculateStartStop(friday.AddHours(23), six, ten, ref start, ref stop);
             Assert.Equal(new[] { friday.AddHours(6), friday.AddHours(22) }, new[] { start, stop });
 
