@@ -111,16 +111,21 @@ namespace DalleLix
             OnReceive.Invoke(this.m_ipAddress);
           }
 
-          // Receiving is re-armed only after a successful EndReceive. Any exception, such as one
-          // after Close disposes the socket, ends the loop silently.
+          // Receiving is re-armed here, or after an error below; the exception after Close
+          // disposes the socket ends the loop silently.
           if (receivingClient != null)
           {
             receivingClient.BeginReceive(new AsyncCallback(requestCallback), receivingClient);
           }
         }
       }
-      catch (Exception)
+      catch (ObjectDisposedException)
       {
+      }
+      catch (Exception ex)
+      {
+        BubbleUpStatus("UDP Receive error: " + ex.Message);
+        receivingClient.BeginReceive(new AsyncCallback(requestCallback), receivingClient);
       }
     }
 

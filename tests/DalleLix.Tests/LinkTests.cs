@@ -76,6 +76,20 @@ namespace DalleLix.Tests
         }
 
         [Fact]
+        public void UdpLinkReportsAFailedReceiveHandlerAndGoesOnReceiving()
+        {
+            Network network = Open(Network.Protocol.UDP);
+            int sent;
+            Network.DataEvent failing = () => { throw new InvalidOperationException("handler failed"); };
+            network.OnReceive += failing;
+            Exchange(network, "127.0.0.1", Port("UDP"), new byte[] { 1 }, out sent);
+            network.OnReceive -= failing;
+            Assert.Equal(Marked("UDP:", new byte[] { 2 }), Exchange(network, "127.0.0.1", Port("UDP"), new byte[] { 2 }, out sent));
+            network.Close();
+            Assert.Contains("UDP Receive error: handler failed", _status);
+        }
+
+        [Fact]
         public void TlsLinkReachesThePanelAndItsCertificatePinRefusesTheCertificate()
         {
             Network network = Open(Network.Protocol.TCP);
