@@ -9,10 +9,11 @@ namespace ramvmain
     internal static class CustomUI
     {
         // timezone [<offset in minutes> <sign: 1 behind UTC, 0 ahead>]: the selector opens on that
-        // offset; it hides itself on Ok and Cancel, and Cancel leaves the hours and minutes empty.
+        // offset, or on the local zone without one; it hides itself on Ok and Cancel, and Cancel
+        // leaves the hours and minutes empty.
         public static int TimeZone(string[] args)
         {
-            var selector = new TimezoneSelector { sHours = args.Length > 0 ? args[0] : "0", sSign = args.Length > 1 ? args[1] : "0" };
+            var selector = new TimezoneSelector { sHours = args.Length > 0 ? args[0] : null, sSign = args.Length > 1 ? args[1] : "0" };
             selector.ShowDialog();
             Console.WriteLine("hours {0} minutes {1} sign {2}", selector.m_HoursUTC, selector.m_MinsUTC, selector.sSign);
             return selector.m_HoursUTC == "" ? 1 : 0;

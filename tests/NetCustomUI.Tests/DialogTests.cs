@@ -49,6 +49,16 @@ namespace NetCustomUI.Tests
             selector.Dispose();
         }
 
+        [Fact]
+        public void TimezoneSelectorWithoutAnOffsetOpensOnTheLocalZone()
+        {
+            var selector = new TimezoneSelector();
+            selector.Show();
+            Assert.True(selector.Visible);
+            Assert.StartsWith("[UTC", Find<MTGCComboBox>(selector, "cbotimezone").Text);
+            selector.Dispose();
+        }
+
         // Opens the dialog on the values given, lets act work on it once shown, then returns the
         // result and the values handed back.
         private static long PointDialog(ref int type, ref int response, ref int style, Action<frmPointType_Response> act)

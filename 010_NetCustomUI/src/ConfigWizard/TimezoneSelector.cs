@@ -51,10 +51,11 @@ namespace ConfigWizard
             try
             {
                 // Integer division gives whole hours. For example, "330" gives 5 hours and a
-                // remainder of 30, shown as "05" and "30". Null or non-numeric text throws and
-                // lands in the catch below.
-                double iHalfIncrements = int.Parse(sHours) / 60;
-                double remainder = int.Parse(sHours) - (int)(iHalfIncrements * 60);
+                // remainder of 30, shown as "05" and "30". Null or empty text opens on the local
+                // zone; non-numeric text throws and lands in the catch below.
+                int iMinutes = String.IsNullOrEmpty(sHours) ? 0 : int.Parse(sHours);
+                double iHalfIncrements = iMinutes / 60;
+                double remainder = iMinutes - (int)(iHalfIncrements * 60);
                 
                 dataTable = new DataTable("TimeZone");
                 dataTZCountries = new DataTable("TZCountries");
@@ -75,7 +76,7 @@ namespace ConfigWizard
                 m_HoursUTC = String.Format("{0:D2}", Convert.ToInt32(iHalfIncrements));
                m_MinsUTC = String.Format("{0:D2}", Convert.ToInt32(remainder));
 
-               if (m_HoursUTC != "")
+               if (!String.IsNullOrEmpty(sHours))
                { 
                     if (m_HoursUTC != "00")
                     {
