@@ -801,10 +801,10 @@ namespace RPSCellular
 
             if (planID == -1)
             {
-                // Null when the service returned no plans.
+                // Null, here and for any other planID, when the service returned no plans.
                 servicePlans = servicePlansAll;
             }
-            else
+            else if (servicePlansAll != null)
             {
                 foreach (CellularDataPlan plan in servicePlansAll)
                 {
