@@ -353,8 +353,8 @@ Partial Public Class PrintListCrystalReport
 						
 					Case "11"
 						Listreport.D_11ColumnListReport.SectionFormat.EnableSuppress = False
-						Listreport.OpenSubreport("11ColumnListlReport.rpt").SetDataSource(PanelListTable)
-						ReportDoc = Listreport.OpenSubreport("11ColumnListlReport.rpt")
+						Listreport.OpenSubreport("11ColumnListReport.rpt").SetDataSource(PanelListTable)
+						ReportDoc = Listreport.OpenSubreport("11ColumnListReport.rpt")
 						
 					Case "12"
 						Listreport.D_12ColumnListReport.SectionFormat.EnableSuppress = False

@@ -412,8 +412,8 @@ Public Class PrintListCrystalReport
                         oSubReport = Listreport.OpenSubreport("10ColumnListReport.rpt")
                     Case "11"
                         Listreport.D_11ColumnListReport.SectionFormat.EnableSuppress = False
-                        Listreport.OpenSubreport("11ColumnListlReport.rpt").SetDataSource(PanelListTable)
-                        oSubReport = Listreport.OpenSubreport("11ColumnListlReport.rpt")
+                        Listreport.OpenSubreport("11ColumnListReport.rpt").SetDataSource(PanelListTable)
+                        oSubReport = Listreport.OpenSubreport("11ColumnListReport.rpt")
                     Case "12"
                         Listreport.D_12ColumnListReport.SectionFormat.EnableSuppress = False
                         Listreport.OpenSubreport("12ColumnListReport.rpt").SetDataSource(PanelListTable)
