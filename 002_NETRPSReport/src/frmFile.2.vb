@@ -269,7 +269,6 @@ Friend Class frmFile
 			If ApplyEnabled Then
 				ckbApplyAll.CheckState = CheckState.Checked
 			End If
-			Me.ShowDialog()
 		Catch
 			modErrorHandler.ErrCheck()
 			Me.Close()
